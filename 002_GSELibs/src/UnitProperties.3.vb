@@ -83,7 +83,7 @@ Partial Public Class UnitProperties
     ''' <summary>
     ''' _SkillNotice is formatted with three values: the slot label, the list position and the UUID.
     ''' </summary>
-    Private Sub ShowText(flb As FelliLossSplitButton, str() As String)
+    Private Sub ShowText(flb As ElriVelSplitButton, str() As String)
         flb.Text = String.Format(_SkillNotice, str)
         ' A position of 0 or less means GetSkillIndex did not find the equipped UUID among the
         ' learnt skills, so the slot is drawn red. The text 无 is not numeric, so it stays blue.
@@ -114,7 +114,7 @@ Partial Public Class UnitProperties
     End Function
     Private Function ReplaceFunction(idx As Integer, UUID As String) As Boolean
         ' Writes UUID into position idx of allUnit.<id>.f. An empty string clears that slot.
-        Return changeArrayItem(JInfo(GetDataOrgFilenameIndex("DataUnit")), $"allUnit.{_UnitIdentity}.f", {idx}, {UUID})
+        Return changeArrayItem((JInfo(GetDataOrgFilenameIndex("DataUnit"))), $"allUnit.{_UnitIdentity}.f", {idx}, {UUID})
     End Function
     Private Function ReplaceMain(info As String, UUID As String) As Boolean
         ' Button-to-key mapping: flbLeft→a, flbRight→s, flbUltimate→d, flbSpace→g. These are the
@@ -277,7 +277,7 @@ Partial Public Class UnitProperties
         If IfDelete Then
             ' When only checking, a match in f returns True without writing.
             Dim ifok As Boolean = True
-            If ifRemove Then ifok = changeArrayItem(JInfo(GetDataOrgFilenameIndex("DataUnit")), $"allUnit.{_UnitIdentity}.f", {deteteindex}, {String.Empty})
+            If ifRemove Then ifok = changeArrayItem((JInfo(GetDataOrgFilenameIndex("DataUnit"))), $"allUnit.{_UnitIdentity}.f", {deteteindex}, {String.Empty})
             Return ifok
         End If
         Return False

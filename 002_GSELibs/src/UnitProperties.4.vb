@@ -5,6 +5,8 @@ Partial Public Class UnitProperties
 
 #Region "Properties"
     <DebuggerBrowsable(DebuggerBrowsableState.Never)> Private _UnitIdentity As String
+    Private _TabName As String
+    Private _IsPlayer As Boolean
     ''' <summary>
     ''' Inventory capacity before any ring bonus.
     ''' </summary>

@@ -159,11 +159,11 @@ Partial Public Class UnitProperties
             Sub(sender As Object, e As EventArgs)
                 ' Setting DialogResult on the hosting form closes the modal dialog and becomes the
                 ' return value of ShowDialog.
-                DHProer.Parent.DialogResult = DialogResult.OK '设置对话框结果为确定
+                DHProer.ParentForm.DialogResult = DialogResult.OK '设置对话框结果为确定
             End Sub
         AddHandler btnCancel.Click,
             Sub(sender As Object, e As EventArgs)
-                DHProer.Parent.DialogResult = DialogResult.Cancel '设置对话框结果为取消
+                DHProer.ParentForm.DialogResult = DialogResult.Cancel '设置对话框结果为取消
             End Sub
         ' SetDHProper is only called for a list of exactly 7 values.
         If item IsNot Nothing AndAlso item.Count = 7 Then

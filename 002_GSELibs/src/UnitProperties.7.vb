@@ -10,8 +10,6 @@ Imports Newtonsoft.Json.Linq
 Partial Public Class UnitProperties
     Inherits System.Windows.Forms.UserControl
 
-    Property UnitIdentity As String
-
     Private Sub ModifyUnit(sender As Object, e As EventArgs)
         If tvRelationship.SelectedNode Is Nothing Then
             Return

@@ -5,9 +5,6 @@ Imports Newtonsoft.Json.Linq
 Partial Public Class UnitProperties
     Inherits System.Windows.Forms.UserControl
 
-    Public Property UnitIdentity As String
-    Public Property Changed As Boolean
-
     'Windows 窗体设计器所必需的
 
 #Region "修改目标角色和其他Unit的关系"
@@ -395,7 +392,7 @@ Partial Public Class UnitProperties
     End Function
 
     Private Sub initSearchCB()
-        Dim NewCB As New FelliLossComboBox With {
+        Dim NewCB As New ElriVelComboBox With {
             .Name = "fcbSearchItem"
         }
         tpItems.Controls.Add(NewCB)

@@ -8,18 +8,6 @@ Partial Public Class UnitProperties
 
 #Region " Declaration "
 
-    '单元标识符
-    Public Property UnitIdentity As String
-    '标签名
-    Public Property TabName As String
-    '是否为玩家
-    Public Property IsPlayer As Boolean
-    '名字改变附载的消息
-    Public Property NameChangeInfo As Dictionary(Of String, String)
-
-    '标识是否进行过更改
-    Public Property Changed As Boolean
-
     '数据引用
     Private PlayerInfo As ModifiedData
     ''' <summary>
@@ -74,12 +62,6 @@ Partial Public Class UnitProperties
     ''' Holds a reference to a Form and is Nothing until assigned.
     ''' </summary>
     Private _Mainwin As Form
-
-    ''' <summary>
-    ''' A compile-time constant, so a change takes a rebuild; it is separate from the mutable total
-    ''' inventory size below.
-    ''' </summary>
-    Private Const _BaseInvSize As Integer = 34
 
 
     ''' <summary>
