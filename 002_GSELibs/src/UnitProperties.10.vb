@@ -94,9 +94,8 @@ Partial Public Class UnitProperties
                 Dim oldId As Integer = PlayerInfo.ExistAddLucks(key), newId As Integer = AddLuckId(cb.Text)
                 If oldId = newId Then Continue For
                 ret = ret And changeKeyValue(J(GetDataOrgFilenameIndex("DataWorld")), $"playerLog.upGrade.{key}", "luck", newId)
-                For Each l In qn.Where(Function(t) CInt(t("q")) = oldId)
-                    l("q") = newId
-                Next
+                Dim held As JToken = qn.FirstOrDefault(Function(t) CInt(t("q")) = oldId)
+                If held IsNot Nothing Then held("q") = newId
                 PlayerInfo.ReplaceAddLucks(oldId) = newId
             Next
             If cbEnableExtendedAddLucks.Checked Then

@@ -342,7 +342,7 @@ Partial Public Class UnitProperties
         RefreshSkillList()
     End Sub
 
-    Private Sub SkillModiend(ifbtn As Boolean)
+    Private Sub SkillModiend(ifbtn As Boolean) Handles siSkillInfo.AccModiClick
         If Not siSkillInfo.IfChanged Then Exit Sub
         ' The JSON round trip produces a separate SkillDetail instance, so later edits in
         ' siSkillInfo do not change the stored entry.

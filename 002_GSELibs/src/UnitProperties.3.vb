@@ -175,12 +175,12 @@ Partial Public Class UnitProperties
         Return str
     End Function
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs)
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Dim j As JToken = JToken.FromObject(_UnitSkillInfos)
         DumpJToken(j)
     End Sub
 
-    Private Sub Button2_Click(sender As Object, e As EventArgs)
+    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         Dim j As JToken = JToken.FromObject(_RelationShip)
         DumpJToken(j)
     End Sub
@@ -198,7 +198,7 @@ Partial Public Class UnitProperties
         wnd.Show()
     End Sub
 
-    Private Sub btnAddSkill_Click(sender As Object, e As EventArgs)
+    Private Sub btnAddSkill_Click(sender As Object, e As EventArgs) Handles btnAddSkill.Click
         Dim newUUID As String
         ' Draws new UUIDs until one is not already a learnt-skill key.
         Do
@@ -216,7 +216,7 @@ Partial Public Class UnitProperties
         End If
     End Sub
 
-    Private Sub btnRemoveSelSkill_Click(sender As Object, e As EventArgs)
+    Private Sub btnRemoveSelSkill_Click(sender As Object, e As EventArgs) Handles btnRemoveSelSkill.Click
         If lbSkills.SelectedIndex >= 0 Then
             ' List rows are assumed to follow _UnitSkillInfos key order, so SelectedIndex is used
             ' directly as a key index.
@@ -317,11 +317,11 @@ Partial Public Class UnitProperties
     ''' Clicking a row other than the one loaded in the editor clears the editor. Reselecting the
     ''' loaded row keeps any edits in progress.
     ''' </summary>
-    Private Sub lbSkills_Sic(sender As Object, e As EventArgs)
+    Private Sub lbSkills_Sic(sender As Object, e As EventArgs) Handles lbSkills.SelectedIndexChanged
         If lbSkills.SelectedIndex = _LastEditSkillIdx Then Exit Sub
         siSkillInfo.ClearContents()
     End Sub
-    Private Sub lbSkills_Doubleclick(sender As Object, e As MouseEventArgs)
+    Private Sub lbSkills_Doubleclick(sender As Object, e As MouseEventArgs) Handles lbSkills.MouseDoubleClick
         If lbSkills.SelectedIndex < 0 OrElse siSkillInfo.IsLoading Then Exit Sub
         ' Rows showing 未分类 have no known skill id, so the editor is cleared instead of loaded.
         If checkSkillExist(lbSkills.SelectedItem.ToString) Then siSkillInfo.ClearContents() : Exit Sub

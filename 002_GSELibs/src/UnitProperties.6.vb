@@ -324,6 +324,33 @@ Partial Public Class UnitProperties
         Call RemoveItem(Opt)
         UpdateInvSizeNotice()
     End Sub
+    ''' <summary>
+    ''' Adds the item selected in the shown catalog list, tbAddItemAmount of it (1 when empty); an
+    ''' item already held gains the amount.
+    ''' </summary>
+    Private Sub btnItemAdd_Click(sender As Button, e As EventArgs) Handles btnAddToInventory.Click, btnAddToStorage.Click
+        Dim Opt = IIf(sender.Name = "btnAddToStorage", 0, 1)
+        Dim lb As ListBox = tcItemCata.SelectedTab.Controls(0)
+        If lb.SelectedIndex < 0 Then
+            MsgBox("请选择一个想要加入的物品", MsgBoxStyle.Exclamation, "创世")
+            Return
+        End If
+        Dim ItemID As Integer = _GBInfo.IDAllItemInfo(CInt(lb.Name.Replace("lbItemCata_", ""))).Keys.ToArray(lb.SelectedIndex)
+        Dim Amount As Integer = If(IsNumeric(tbAddItemAmount.Text), CInt(tbAddItemAmount.Text), 1)
+        Dim idx As Integer = CheckContain(Opt, ItemID)
+        If idx >= 0 Then
+            ModiAmount(Opt, idx, If(Opt = 0, _StorageIteminfoClasses, _InventoryIteminfoClasses)(idx).w(2) + Amount)
+        Else
+            AddItem(Opt, New List(Of Integer) From {1, ItemID, Amount})
+            _Changed = True
+        End If
+        If Opt = 0 Then LoadStorageItems(True) Else LoadInventoryItems(True)
+        UpdateInvSizeNotice()
+    End Sub
+    Private Sub btnDumpItems_Click(sender As Button, e As EventArgs) Handles btnDumpInventory.Click, btnDumpStorage.Click
+        Dim items = If(sender.Name = "btnDumpStorage", _StorageIteminfoClasses, _InventoryIteminfoClasses)
+        DumpJToken(New JObject(New JProperty("allProps", JArray.FromObject(items))))
+    End Sub
     Private Sub RemoveItem(OptList As Integer)
         Select Case OptList
             Case 0
@@ -478,7 +505,7 @@ Partial Public Class UnitProperties
             Return GetEffectRootNode(tnode.Parent)
         End If
     End Function
-    Private Sub RelationShipEditEnd(sender As TextBox, e As EventArgs)
+    Private Sub RelationShipEditEnd(sender As TextBox, e As EventArgs) Handles tbRelationValue.TextChanged
         ' While _IsOnInit is True the edit is not marked as a change.
         If Not _IsOnInit Then _Changed = True
         ' An empty box or a lone "-" is left unparsed so the user can still be typing a negative

@@ -10,7 +10,7 @@ Imports Newtonsoft.Json.Linq
 Partial Public Class UnitProperties
     Inherits System.Windows.Forms.UserControl
 
-    Private Sub ModifyUnit(sender As Object, e As EventArgs)
+    Private Sub ModifyUnit(sender As Object, e As EventArgs) Handles btnReplaceUnit.Click
         If tvRelationship.SelectedNode Is Nothing Then
             Return
         End If
@@ -104,7 +104,7 @@ Partial Public Class UnitProperties
         RaiseEvent OnTargetUnitEdited(_GBInfo.GlobalUnitUUIDIndex(_UnitIndex))
     End Sub
 
-    Private Sub RemoveUnit(sender As Object, e As EventArgs)
+    Private Sub RemoveUnit(sender As Object, e As EventArgs) Handles tsmiRemoveRelation.Click
         If MsgBox("确定要删除选定关系吗?", vbYesNo + vbQuestion, "创世") = vbNo Then
             Return
         End If
@@ -181,7 +181,7 @@ Partial Public Class UnitProperties
         End If
     End Sub
 
-    Private Sub AddRelation(sender As Object, e As EventArgs)
+    Private Sub AddRelation(sender As Object, e As EventArgs) Handles tsmiAddRelation.Click
         Dim modify_type_idx As Integer = _Effect_Relationship_RootNode.Index
 
         Dim _UnitIndex As Integer = AddOrReplaceUnit(IIf(modify_type_idx = 0 OrElse modify_type_idx = 4, True, False))

@@ -357,7 +357,7 @@ Partial Public Class UnitProperties
     End Sub
 
 
-    Private Sub btnAllExSkill_Click(sender As Object, e As EventArgs)
+    Private Sub btnAllExSkill_Click(sender As Object, e As EventArgs) Handles btnAllExSkill.Click
         Dim bRet As Boolean = True
         ' And, not AndAlso, so the second array is still replaced when the first fails and the
         ' result reports both.
@@ -402,7 +402,7 @@ Partial Public Class UnitProperties
         AddHandler NewCB.TextChanged, AddressOf SearchItem
     End Sub
 
-    Private Sub btnAddDH_Click(sender As Object, e As EventArgs)
+    Private Sub btnAddDH_Click(sender As Object, e As EventArgs) Handles btnAddDH.Click
         Dim rets = CreateOrModiDH(Nothing, False)
         If rets IsNot Nothing Then
             ' Only a full result of seven values becomes a new item; anything else adds nothing.
@@ -431,7 +431,7 @@ Partial Public Class UnitProperties
         End If
     End Sub
 
-    Private Sub btnOneKeyClearStorage_Click(sender As Object, e As EventArgs)
+    Private Sub btnOneKeyClearStorage_Click(sender As Object, e As EventArgs) Handles btnOneKeyClearStorage.Click
         ' Clearing storage cannot be undone, so two separate confirmations are required.
         If MsgBox($"确定清除所有建木物品？{Environment.NewLine}警告：此操作不可逆！", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "创世") = MsgBoxResult.Yes Then
             If MsgBox($"再次确定，清除所有建木物品？{Environment.NewLine}警告：此操作不可逆！", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "创世") = MsgBoxResult.Yes Then
