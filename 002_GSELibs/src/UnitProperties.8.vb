@@ -284,7 +284,7 @@ Partial Public Class UnitProperties
     Private Function CheckIfAlive(UUID As String) As Boolean
         ' A unit counts as alive only while its id is a key under allUnit in the DataUnit data;
         ' the Change and Remove methods skip the old side when it is not.
-        Return CheckContainsKey(JInfo(GetDataOrgFilenameIndex("DataUnit")), $"allUnit.{UUID}")
+        Return CheckContainsKey(JInfo(GetDataOrgFilenameIndex("DataUnit"))("allUnit"), UUID)
     End Function
 
     Private Function CheckExistRelationship(UUID As String) As Boolean

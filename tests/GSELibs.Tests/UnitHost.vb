@@ -43,6 +43,11 @@ Friend Class UnitHost
         Application.DoEvents()
     End Sub
 
+    Public Function RelationMenu(name As String) As ToolStripItem
+        Dim menu = GetType(UnitProperties).GetProperty("cmsEditRelationShip", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Unit)
+        Return CType(menu, ContextMenuStrip).Items(name)
+    End Function
+
     Public Function UnitJson(id As String) As JToken
         Return Save(GameSaveOperator.FileNames.DataUnit)("allUnit")(id)
     End Function
