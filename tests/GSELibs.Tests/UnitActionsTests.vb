@@ -15,8 +15,10 @@ Public Class UnitActionsTests
                          cata.SelectedIndex = 2
                          h.Ctl(Of ListBox)("lbItemCata_2").SelectedIndex = 1
                          h.Ctl(Of Button)("btnAddToStorage").PerformClick()
-                         cata.SelectedIndex = 3
-                         h.Ctl(Of ListBox)("lbItemCata_3").SelectedIndex = 0
+                         ' The search box finds 灵草 in its catalog tab.
+                         h.Ctl(Of ElriVelComboBox)("fcbSearchItem").Text = "灵草"
+                         Assert.Equal(3, cata.SelectedIndex)
+                         Assert.Equal(0, h.Ctl(Of ListBox)("lbItemCata_3").SelectedIndex)
                          h.Ctl(Of TextBox)("tbAddItemAmount").Text = String.Empty
                          h.Ctl(Of Button)("btnAddToStorage").PerformClick()
                          Assert.Equal("8", h.Ctl(Of ListView)("lvInventoryItems").Items(2).SubItems(1).Text)
@@ -73,7 +75,9 @@ Public Class UnitActionsTests
                                           End Sub)
                          Assert.Equal(5, skills.Items.Count)
                          Assert.EndsWith("心法 流云式", skills.Items(4).ToString)
-                         ' Equip it in 心法2; a second 【劲】 in 心法3 is refused.
+                         ' A slot button opens its menu; equip it in 心法2; a second 【劲】 in 心法3 is refused.
+                         h.Ctl(Of ElriVelSplitButton)("flbFunctions_1").PerformClick()
+                         Assert.True(h.Ctl(Of ElriVelSplitButton)("flbFunctions_1").ContextMenuStrip.Visible)
                          h.Ctl(Of ElriVelSplitButton)("flbFunctions_1").ContextMenuStrip.Items.Cast(Of ToolStripItem).First(Function(i) i.Text.Contains("流云式")).PerformClick()
                          Dim f = h.UnitJson("pl0001")("f")
                          Assert.NotEqual(String.Empty, f(1).ToString)
