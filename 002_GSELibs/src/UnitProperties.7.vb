@@ -16,20 +16,20 @@ Partial Public Class UnitProperties
         End If
         Dim modify_type_idx As Integer = _Editing_Relationship_Node.Parent.Index
         Dim relationship_node_index As Integer = _Editing_Relationship_Node.Index
-        Dim AddUnitUI = IIf(modify_type_idx = 0, True, False)
+        Dim AddUnitUI = IIf(modify_type_idx = 0 OrElse modify_type_idx = 4, True, False)
         Dim _UnitIndex As Integer = AddOrReplaceUnit(AddUnitUI)
         If _UnitIndex = -2 Then
             Return
         End If
-        If modify_type_idx <> 7 And _GBInfo.GlobalUnitUUIDIndex(_UnitIndex) = _RelationShip.GetPlayerUUID Then
+        If modify_type_idx <> 7 And _UnitIndex >= 0 AndAlso _GBInfo.GlobalUnitUUIDIndex(_UnitIndex) = _RelationShip.GetPlayerUUID Then
             If modify_type_idx < 12 AndAlso CheckExistRelationship(_GBInfo.GlobalUnitUUIDIndex(_UnitIndex)) Then
                 MsgBox($"角色【{_RelationShip.GetNameFromUUID(_GBInfo.GlobalUnitUUIDIndex(_UnitIndex))}】已存在于其他关系中，修改终止", vbOKOnly, "创世")
                 Return
             End If
         End If
 
-        tbRelationName.Text = _GBInfo.GlobalUnitList.Values.ToArray()(_UnitIndex)
-        tbRelationUUID.Text = _GBInfo.GlobalUnitUUIDIndex(_UnitIndex)
+        If _UnitIndex >= 0 Then tbRelationName.Text = _GBInfo.GlobalUnitList.Values.ToArray()(_UnitIndex)
+        If _UnitIndex >= 0 Then tbRelationUUID.Text = _GBInfo.GlobalUnitUUIDIndex(_UnitIndex)
         Select Case modify_type_idx
             Case 0, 4
                 If _UnitIndex = -1 Then
@@ -99,9 +99,10 @@ Partial Public Class UnitProperties
         End Select
 
         InitRelationShipInfoTreeview()
-        tvRelationship.SelectedNode = tvRelationship.Nodes(modify_type_idx).Nodes(relationship_node_index)
+        ' An adoptive parent removed with 无 leaves no entry at its index; its category is selected.
+        tvRelationship.SelectedNode = If(relationship_node_index < tvRelationship.Nodes(modify_type_idx).Nodes.Count, tvRelationship.Nodes(modify_type_idx).Nodes(relationship_node_index), tvRelationship.Nodes(modify_type_idx))
         tvRelationship.Focus()
-        RaiseEvent OnTargetUnitEdited(_GBInfo.GlobalUnitUUIDIndex(_UnitIndex))
+        If _UnitIndex >= 0 Then RaiseEvent OnTargetUnitEdited(_GBInfo.GlobalUnitUUIDIndex(_UnitIndex))
     End Sub
 
     Private Sub RemoveUnit(sender As Object, e As EventArgs) Handles tsmiRemoveRelation.Click
@@ -175,6 +176,9 @@ Partial Public Class UnitProperties
         If NextIndex > 0 Then
             tvRelationship.SelectedNode = tvRelationship.Nodes(modify_type_idx).Nodes(IIf(relationship_node_index - 1 < 0, 0, relationship_node_index - 1))
             tvRelationship.Focus()
+        Else
+            ' With no entry left the category is selected, which clears the panel and locks 替换.
+            tvRelationship.SelectedNode = tvRelationship.Nodes(modify_type_idx)
         End If
         If old_uuid <> "" Then
             RaiseEvent OnTargetUnitEdited(old_uuid)
@@ -452,7 +456,10 @@ Partial Public Class UnitProperties
     End Sub
 
     Private Sub ChangeNowRelation(OldOne As String, NewOne As String)
-        If CheckContainsKey(_RelationShip.OtherRelationships.Item("d"), OldOne) Then
+        ' A new unit that already has an entry keeps it, and the old unit's entry goes.
+        If OldOne <> NewOne AndAlso CheckContainsKey(_RelationShip.OtherRelationships.Item("d"), NewOne) Then
+            RemoveNowRelation(OldOne)
+        ElseIf CheckContainsKey(_RelationShip.OtherRelationships.Item("d"), OldOne) Then
             Rename(CType(_RelationShip.OtherRelationships.Item("d"), JObject).Item($"{OldOne}"), $"{NewOne}")
         Else
             If NewOne <> _RelationShip.GetPlayerUUID() Then

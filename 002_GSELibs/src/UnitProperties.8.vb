@@ -34,6 +34,7 @@ Partial Public Class UnitProperties
                 End If
             End If
         End If
+        If NewOne = "" Then Exit Sub
 
         If NewOne <> "" Then
             Dim NewOneRelation = GetUnitRelation(NewOne)

@@ -139,4 +139,42 @@ Public Class UnitActionsTests
                          Assert.Equal(250, CInt(x("d")("un0004")))
                      End Sub)
     End Sub
+
+    <Fact>
+    Public Sub RelationsReplacedWithNoneOrAKnownUnitAndAnEmptiedCategory()
+        UnitHost.Run(Sub()
+                         Dim h As New UnitHost()
+                         h.Tab(2)
+                         Dim tree = h.Ctl(Of TreeView)("tvRelationship")
+                         Dim replace = h.Ctl(Of Button)("btnReplaceUnit")
+                         ' A parent is set, then 替换 with 无 (preselected) takes it away on both sides.
+                         tree.SelectedNode = tree.Nodes(0).Nodes(0)
+                         UnitHost.Dialogs(Sub() replace.PerformClick(), UnitHost.Pick("un0004"))
+                         Assert.Equal({"pl0001"}, h.UnitJson("un0004")("x")("w").Select(Function(t) t.ToString).ToArray())
+                         UnitHost.Dialogs(Sub() replace.PerformClick(), UnitHost.Press("确定"))
+                         Assert.Empty(h.UnitJson("un0004")("x")("w"))
+                         ' So does an adoptive parent, whose entry goes.
+                         tree.SelectedNode = tree.Nodes(4)
+                         UnitHost.Dialogs(Sub() h.RelationMenu("tsmiAddRelation").PerformClick(), UnitHost.Pick("un0004"))
+                         tree.SelectedNode = tree.Nodes(4).Nodes(0)
+                         UnitHost.Dialogs(Sub() replace.PerformClick(), UnitHost.Press("确定"))
+                         Assert.Empty(h.UnitJson("un0004")("x")("y"))
+                         ' The spouse is replaced with the brother, who already has an affinity entry.
+                         tree.SelectedNode = tree.Nodes(7).Nodes(0)
+                         UnitHost.Dialogs(Sub() replace.PerformClick(), UnitHost.Pick("un0003"))
+                         Assert.Equal(String.Empty, h.UnitJson("un0002")("x")("i").ToString)
+                         Assert.Equal("pl0001", h.UnitJson("un0003")("x")("i").ToString)
+                         ' Once the last brother is removed, 替换 has nothing to act on.
+                         tree.SelectedNode = tree.Nodes(3).Nodes(0)
+                         UnitHost.Dialogs(Sub() h.RelationMenu("tsmiRemoveRelation").PerformClick(), UnitHost.Press("Yes"))
+                         Assert.False(replace.Enabled)
+                         Assert.Equal(String.Empty, h.Ctl(Of TextBox)("tbRelationUUID").Text)
+                         h.Apply()
+                         Dim x = h.UnitJson("pl0001")("x")
+                         Assert.Equal({"", ""}, x("q").Select(Function(t) t.ToString).ToArray())
+                         Assert.Empty(x("t"))
+                         Assert.Equal("un0003", x("i").ToString)
+                         Assert.Equal({"un0003", "un0004"}, CType(x("d"), JObject).Properties.Select(Function(p) p.Name).ToArray())
+                     End Sub)
+    End Sub
 End Class
