@@ -498,7 +498,7 @@ Public Class DataOperator
             ' The element is cloned, edited, and then written back whole at the same index. An
             ' index out of range returns False.
             Dim sub_json As JToken = TryCast(token.SelectToken(propertyid), JArray)(index).DeepClone
-            sub_json($"{key}") = keyvalue
+            sub_json($"{key}") = JToken.FromObject(keyvalue)
             TryCast(token.SelectToken(propertyid), JArray)(index) = sub_json
             Return True
         Catch ex As Exception
@@ -618,10 +618,8 @@ Public Class DataOperator
     Public Shared Function removeArrayItem(ByRef token As JToken, propertyid As String, removeindex As String()) As Boolean
         Try
             For Each item In removeindex
-                Select Case TryCast(token.SelectToken(propertyid), JArray).IndexOf(item)
-                    Case Is >= 0
-                        TryCast(token.SelectToken(propertyid), JArray).Remove(item)
-                End Select
+                ' Elements are matched by value; JArray.IndexOf and Remove compare references.
+                TryCast(token.SelectToken(propertyid), JArray).Where(Function(x) x.ToString = item).ToList().ForEach(Sub(x) x.Remove())
             Next
             Return True
         Catch ex As Exception

@@ -134,8 +134,16 @@ Partial Public Class UnitProperties
         Return changeKeyValue(J(GetDataOrgFilenameIndex("DataUnit")), UnitPath(".q"), "r", cbGender.SelectedIndex + 1)
     End Function
 
+    ''' <summary>
+    ''' Hobby ids run on from 201; a hobby the table lacks, shown as no selection, stays as it was.
+    ''' </summary>
     Private Function ChangeUnitHobby(ByRef J As List(Of JObject)) As Boolean
-        Return changeArrayItem(J(GetDataOrgFilenameIndex("DataUnit")), UnitPath(".q.qv"), {0, 1, 2}, New JArray(InfoChoice1.SelectedIndex + 201, InfoChoice2.SelectedIndex + 201, InfoChoice3.SelectedIndex + 201))
+        Dim ret As Boolean = True
+        Dim choices = {InfoChoice1, InfoChoice2, InfoChoice3}
+        For i = 0 To 2
+            If choices(i).SelectedIndex >= 0 Then ret = ret And changeArrayItem(J(GetDataOrgFilenameIndex("DataUnit")), UnitPath(".q.qv"), {i}, New JArray(choices(i).SelectedIndex + 201))
+        Next
+        Return ret
     End Function
 
     ''' <summary>

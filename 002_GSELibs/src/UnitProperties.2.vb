@@ -54,8 +54,8 @@ Partial Public Class UnitProperties
 
         If _Numeric_Restrict_Ignore.Contains(sender.Name) Then Exit Sub
 
-        ' A rejected keystroke still marks the panel as changed. Amount boxes also run their
-        ' end-of-edit handler.
+        ' A rejected keystroke still marks the panel as changed. The two inline amount boxes also
+        ' run their end-of-edit handler.
         If Not Char.IsDigit(e.KeyChar) And Not Char.IsControl(e.KeyChar) Then
             If Not _IsOnInit Then
                 _Changed = True
@@ -65,7 +65,7 @@ Partial Public Class UnitProperties
                 Exit Sub
             End If
 
-            If sender.Name.Contains("Amount") Then
+            If {"tbEditStorageAmount", "tbEditInventoryAmount"}.Contains(sender.Name) Then
                 tbEditAmount_ModifyEnd(sender, New EventArgs())
             End If
 

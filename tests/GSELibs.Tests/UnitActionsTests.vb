@@ -20,6 +20,10 @@ Public Class UnitActionsTests
                          Assert.Equal(3, cata.SelectedIndex)
                          Assert.Equal(0, h.Ctl(Of ListBox)("lbItemCata_3").SelectedIndex)
                          h.Ctl(Of TextBox)("tbAddItemAmount").Text = String.Empty
+                         ' A letter is refused in the add box, with no inline amount edit behind it.
+                         Dim letter As New KeyPressEventArgs("x"c)
+                         GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(h.Ctl(Of TextBox)("tbAddItemAmount"), {letter})
+                         Assert.True(letter.Handled)
                          h.Ctl(Of Button)("btnAddToStorage").PerformClick()
                          Assert.Equal("8", h.Ctl(Of ListView)("lvInventoryItems").Items(2).SubItems(1).Text)
                          Assert.Equal("青锋剑", h.Ctl(Of ListView)("lvStorageItems").Items(2).Text)

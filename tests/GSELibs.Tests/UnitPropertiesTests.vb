@@ -75,7 +75,8 @@ Public Class UnitPropertiesTests
     <Fact>
     Public Sub ChoicesAreMappedToTheirIds()
         UnitHost.Run(Sub()
-                         Dim h As New UnitHost()
+                         ' 210 is not in the hobby table: its combo shows nothing and the id stays.
+                         Dim h As New UnitHost(edit:=Sub(s) s(GameSaveOperator.FileNames.DataUnit).SelectToken("allUnit.pl0001.q")("qv") = New JArray(201, 210, 203))
                          h.Ctl(Of ComboBox)("cbGender").SelectedIndex = 2
                          h.Ctl(Of ComboBox)("q_qv_1").SelectedIndex = 5
                          h.Ctl(Of ComboBox)("q_f").SelectedIndex = 6
@@ -89,7 +90,7 @@ Public Class UnitPropertiesTests
                          h.Apply()
                          Dim q = h.UnitJson("pl0001")("q")
                          Assert.Equal(3, CInt(q("r")))
-                         Assert.Equal({206, 203, 205}, q("qv").Select(Function(t) CInt(t)).ToArray())
+                         Assert.Equal({206, 210, 203}, q("qv").Select(Function(t) CInt(t)).ToArray())
                          Assert.Equal(7, CInt(q("f")))
                          Assert.Equal(11, CInt(q("g")))
                          Assert.Equal(11, CInt(q("h")))
@@ -143,6 +144,7 @@ Public Class UnitPropertiesTests
                          Assert.Equal(0, CInt(n("a")))
                          Assert.Equal(99, CInt(n("r")))
                          Assert.Equal("[1,5082066,1,3,11,0,0]", h.UnitJson("pl0001").SelectToken("z.allProps[5].w").ToString(Newtonsoft.Json.Formatting.None))
+                         Assert.Equal(JTokenType.String, h.UnitJson("pl0001").SelectToken("z.allProps[5].e").Type)
                      End Sub)
     End Sub
 

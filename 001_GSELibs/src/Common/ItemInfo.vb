@@ -13,7 +13,7 @@ Namespace GSE.Libs.Common
         <JsonProperty("w")>
         Public Property w As List(Of Integer)
         <JsonProperty("e")>
-        Public Property e As String
+        Public Property e As String = ""
         <JsonExtensionData>
         Public Property Others As New Dictionary(Of String, JToken)
     End Class
