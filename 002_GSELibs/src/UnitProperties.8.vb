@@ -34,7 +34,6 @@ Partial Public Class UnitProperties
                 End If
             End If
         End If
-        If NewOne = "" Then Exit Sub
 
         If NewOne <> "" Then
             Dim NewOneRelation = GetUnitRelation(NewOne)
@@ -45,16 +44,15 @@ Partial Public Class UnitProperties
                 If NewOneRelation.Children.IndexOf($"{ _UnitIdentity}") = -1 Then NewOneRelation.Children.Add($"{ _UnitIdentity}")
             End If
             ReplaceRelation(NewOne, NewOneRelation)
+            AddDestUnitNowRelation(NewOne)
 
-        End If
-        AddDestUnitNowRelation(NewOne)
-
-        ' Linking to the player sets IntimToPlayerUnit to 100 rather than changing the
-        ' now-relation table.
-        If NewOne <> _RelationShip.GetPlayerUUID() Then
-            ChangeNowRelation(OldOne, NewOne)
-        Else
-            _RelationShip.IntimToPlayerUnit = 100
+            ' Linking to the player sets IntimToPlayerUnit to 100 rather than changing the
+            ' now-relation table.
+            If NewOne <> _RelationShip.GetPlayerUUID() Then
+                ChangeNowRelation(OldOne, NewOne)
+            Else
+                _RelationShip.IntimToPlayerUnit = 100
+            End If
         End If
     End Sub
 
