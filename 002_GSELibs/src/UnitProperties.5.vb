@@ -72,7 +72,7 @@ Partial Public Class UnitProperties
                     AddHandler t.KeyPress, AddressOf RestrictDigital
                 End If
 
-                If {"tbPlayerView", "tbAddItemAmount"}.Contains(t.Name) Then
+                If {"tbPlayerView", "tbAddItemAmount", "tbEditStorageAmount", "tbEditInventoryAmount"}.Contains(t.Name) Then
                     AddHandler t.KeyPress, AddressOf RestrictDigital
                 End If
             End If

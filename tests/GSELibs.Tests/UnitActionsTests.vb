@@ -8,6 +8,15 @@ Public Class UnitActionsTests
         UnitHost.Run(Sub()
                          Dim h As New UnitHost(edit:=Sub(s) s(GameSaveOperator.FileNames.DataUnit).SelectToken("allUnit.pl0001.z.allProps[2]")("x") = 1)
                          h.Tab(1)
+                         ' A letter in a backpack row's inline amount box ends the edit with the digits typed.
+                         Dim inventory = h.Ctl(Of ListView)("lvInventoryItems")
+                         Dim cell = inventory.Items(0).SubItems(1).Bounds
+                         UnitHost.DoubleClick(inventory, cell.X + 2, cell.Y + 2)
+                         Dim inline = h.Ctl(Of TextBox)("tbEditInventoryAmount")
+                         inline.Text = "12"
+                         Assert.True(UnitHost.KeyPress(inline, "x"c))
+                         Assert.False(inline.Visible)
+                         Assert.Equal("12", inventory.Items(0).SubItems(1).Text)
                          Dim cata = h.Ctl(Of TabControl)("tcItemCata")
                          h.Ctl(Of ListBox)("lbItemCata_0").SelectedIndex = 0
                          h.Ctl(Of TextBox)("tbAddItemAmount").Text = "3"
@@ -21,15 +30,14 @@ Public Class UnitActionsTests
                          Assert.Equal(0, h.Ctl(Of ListBox)("lbItemCata_3").SelectedIndex)
                          h.Ctl(Of TextBox)("tbAddItemAmount").Text = String.Empty
                          ' A letter is refused in the add box, with no inline amount edit behind it.
-                         Dim letter As New KeyPressEventArgs("x"c)
-                         GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(h.Ctl(Of TextBox)("tbAddItemAmount"), {letter})
-                         Assert.True(letter.Handled)
+                         Assert.True(UnitHost.KeyPress(h.Ctl(Of TextBox)("tbAddItemAmount"), "x"c))
                          h.Ctl(Of Button)("btnAddToStorage").PerformClick()
                          Assert.Equal("8", h.Ctl(Of ListView)("lvInventoryItems").Items(2).SubItems(1).Text)
                          Assert.Equal("青锋剑", h.Ctl(Of ListView)("lvStorageItems").Items(2).Text)
                          cata.SelectedIndex = 5
                          Assert.Equal({"请选择一个想要加入的物品"}, UnitHost.Dialogs(Sub() h.Ctl(Of Button)("btnAddToInventory").PerformClick()))
                          h.Apply()
+                         Assert.Equal(12, CInt(h.UnitJson("pl0001").SelectToken("z.allProps[0].w[2]")))
                          Assert.Equal("{""q"":""it0003"",""w"":[1,1011011,8],""e"":"""",""x"":1}", h.UnitJson("pl0001").SelectToken("z.allProps[2]").ToString(Newtonsoft.Json.Formatting.None))
                          Dim storage As JArray = DataOperator.getStorageItems(h.Save(GameSaveOperator.FileNames.DataBuildTown))
                          Assert.Equal({"5011011:21", "2011011:1", "3021011:3"}, storage.Select(Function(t) $"{t("w")(1)}:{t("w")(2)}").ToArray())

@@ -99,9 +99,18 @@ Friend Class UnitHost
                End Sub
     End Function
 
-    Public Shared Sub DoubleClick(c As Control)
-        GetType(Control).GetMethod("OnMouseDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {New MouseEventArgs(MouseButtons.Left, 2, 1, 1, 0)})
+    Public Shared Sub DoubleClick(c As Control, Optional x As Integer = 1, Optional y As Integer = 1)
+        GetType(Control).GetMethod("OnMouseDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {New MouseEventArgs(MouseButtons.Left, 2, x, y, 0)})
     End Sub
+
+    ''' <summary>
+    ''' Types one key into a box; gives whether the box refused it.
+    ''' </summary>
+    Public Shared Function KeyPress(c As Control, key As Char) As Boolean
+        Dim e As New KeyPressEventArgs(key)
+        GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {e})
+        Return e.Handled
+    End Function
 
     ''' <summary>
     ''' Runs a test body on a thread of its own and closes what it opened.
