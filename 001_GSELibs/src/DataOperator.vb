@@ -10,6 +10,7 @@ Public Class DataOperator
     ''' UUID生成所用的字符串
     ''' </summary>
     Private Shared UUIDGenerateChars As String = "abcdefghijklmnopqrstuvvwxyzABCDEFGHIJKLMNOPQRSTUVWXYZ0123456789"
+    Private Shared UUIDRandom As New Random()
     ''' <summary>
     ''' 设置技能界面的初始json模式
     ''' </summary>
@@ -74,9 +75,11 @@ Public Class DataOperator
     ''' </summary>
     ''' <returns></returns>
     Public Shared Function GenerateUUID() As String
-        Dim length As Integer = UUIDGenerateChars.Length - 1
+        Dim length As Integer = UUIDGenerateChars.Length
         Randomize()
-        Dim r As New Random(Now.Millisecond)
+        ' One generator for every call: a new one seeded from the clock gives the same ids twice
+        ' within one millisecond.
+        Dim r As Random = UUIDRandom
         Dim rst As String = ""
         For index = 0 To 5
             rst &= UUIDGenerateChars(r.Next(0, length))
@@ -331,7 +334,7 @@ Public Class DataOperator
         Try
             ' With an empty propertyid, key is treated as a path relative to token.
             If String.IsNullOrEmpty(propertyid) Then
-                replaceProperty(token, key, propertyvalue)
+                Return replaceProperty(token, key, propertyvalue)
             Else
                 token.SelectToken(propertyid).Item(key).Replace(propertyvalue)
             End If
@@ -455,7 +458,7 @@ Public Class DataOperator
             ' Keys and values are paired by position. A shorter keyvalues array ends the loop with
             ' an exception, returning False after the earlier keys were already changed.
             For i = 0 To keys.Length - 1
-                changeKeyValue(token, propertyid, keys(i), keyvalues(i))
+                If Not changeKeyValue(token, propertyid, keys(i), keyvalues(i)) Then Return False
             Next
             Return True
         Catch ex As Exception
@@ -526,7 +529,7 @@ Public Class DataOperator
     Public Shared Function replaceArray(ByRef token As JToken, propertyid As String, key As String, datareplace As JArray) As Boolean
         Try
             If String.IsNullOrEmpty(propertyid) Then
-                replaceArray(token, key, datareplace)
+                Return replaceArray(token, key, datareplace)
             Else
                 ' This creates the key if it is absent, otherwise it replaces the existing value.
                 token.SelectToken(propertyid)($"{key}") = datareplace

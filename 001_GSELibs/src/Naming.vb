@@ -4,8 +4,8 @@ Namespace GSE.Libs
 Public Class Naming
     Public Shared Function GetSchoolNameString(iValue As Integer, sinfo As Dictionary(Of Integer, String)) As String
         Dim ret As String = $"(Id:{iValue})"
-        ' Known names lose every "E"; unknown IDs return "(Id:5)".
-        If sinfo.ContainsKey(iValue) Then Return sinfo(iValue).Replace("E", String.Empty)
+        ' Known IDs return their name; unknown IDs return "(Id:5)".
+        If sinfo.ContainsKey(iValue) Then Return sinfo(iValue)
         Return ret
     End Function
 End Class

@@ -175,9 +175,9 @@ Public Class RelationShip
     Public Sub RemoveIfNotContainInList(ByVal UUIDList As List(Of String))
         For Each i In {0, 1, 2, 3, 4, 5, 6, 8, 9, 10}
             Dim r As New List(Of Integer)
-            For Each s1 As String In Me(i)
-                If UUIDList.Contains(s1) = False Then
-                    r.Add(Me(i).IndexOf(s1))
+            For idx As Integer = 0 To Me(i).Count - 1
+                If UUIDList.Contains(Me(i)(idx)) = False Then
+                    r.Add(idx)
                 End If
             Next
             r.Reverse() '倒序 防止RemoveList时因为index变化跳掉数据
@@ -262,6 +262,13 @@ Public Class RelationShip
             Return Name
         End If
     End Function
+    ''' <summary>
+    ''' A node made by ToTreeNode carries its UUID as its Name, so units sharing a name stay apart
+    ''' while it still shows that unit's name; any other node is looked up by the name it shows.
+    ''' </summary>
+    Private Function GetUUIDFromNode(ByVal Node As TreeNode, ByVal Name As String) As String
+        Return If(Not String.IsNullOrEmpty(Node.Name) AndAlso GetNameFromUUID(Node.Name) = Name, Node.Name, GetUUIDFromName(Name))
+    End Function
 
     ''' <summary>
     ''' 从树结构生成数据
@@ -276,57 +283,57 @@ Public Class RelationShip
                 Case 0 '"父母"
                     Me.Parent.Clear()
                     For Each n As TreeNode In t.Nodes
-                        Me.Parent.Add(GetUUIDFromName(n.Text))
+                        Me.Parent.Add(GetUUIDFromNode(n, n.Text))
                     Next
                 Case 1 '"子女"
                     Me.Children.Clear()
                     For Each n As TreeNode In t.Nodes
-                        Me.Children.Add(GetUUIDFromName(n.Text))
+                        Me.Children.Add(GetUUIDFromNode(n, n.Text))
                     Next
                 Case 2 '"私生子"
                     Me.ChildrenPrivate.Clear()
                     For Each n As TreeNode In t.Nodes
-                        Me.ChildrenPrivate.Add(GetUUIDFromName(n.Text))
+                        Me.ChildrenPrivate.Add(GetUUIDFromNode(n, n.Text))
                     Next
                 Case 3 '"兄弟姐妹"
                     Me.Brother.Clear()
                     For Each n As TreeNode In t.Nodes
-                        Me.Brother.Add(GetUUIDFromName(n.Text))
+                        Me.Brother.Add(GetUUIDFromNode(n, n.Text))
                     Next
                 Case 4 '"义父母"
                     Me.ParentBack.Clear()
                     For Each n As TreeNode In t.Nodes
-                        Me.ParentBack.Add(GetUUIDFromName(n.Text))
+                        Me.ParentBack.Add(GetUUIDFromNode(n, n.Text))
                     Next
                 Case 5 '"义子女"
                     Me.ChildrenBack.Clear()
                     For Each n As TreeNode In t.Nodes
-                        Me.ChildrenBack.Add(GetUUIDFromName(n.Text))
+                        Me.ChildrenBack.Add(GetUUIDFromNode(n, n.Text))
                     Next
                 Case 6 '"义兄弟姐妹"
                     Me.BrotherBack.Clear()
                     For Each n As TreeNode In t.Nodes
-                        Me.BrotherBack.Add(GetUUIDFromName(n.Text))
+                        Me.BrotherBack.Add(GetUUIDFromNode(n, n.Text))
                     Next
                 Case 7 '"夫妻"
                     Me.Married = Nothing
                     ' ToTreeNode always gives this node exactly one child, even when Married is
                     ' empty, so Item(0) exists for trees it built.
-                    Me.Married = GetUUIDFromName(t.Nodes.Item(0).Text)
+                    Me.Married = GetUUIDFromNode(t.Nodes.Item(0), t.Nodes.Item(0).Text)
                 Case 8 '"道侣"
                     Me.Lover.Clear()
                     For Each n As TreeNode In t.Nodes
-                        Me.Lover.Add(GetUUIDFromName(n.Text))
+                        Me.Lover.Add(GetUUIDFromNode(n, n.Text))
                     Next
                 Case 9 '"师傅"
                     Me.Master.Clear()
                     For Each n As TreeNode In t.Nodes
-                        Me.Master.Add(GetUUIDFromName(n.Text))
+                        Me.Master.Add(GetUUIDFromNode(n, n.Text))
                     Next
                 Case 10 '"徒弟"
                     Me.Student.Clear()
                     For Each n As TreeNode In t.Nodes
-                        Me.Student.Add(GetUUIDFromName(n.Text))
+                        Me.Student.Add(GetUUIDFromNode(n, n.Text))
                     Next
                 Case 11 '"对主角好感度"
                     Me.IntimToPlayerUnit = CDbl(t.Nodes.Item(0).Text)
@@ -337,9 +344,9 @@ Public Class RelationShip
                     For Each n As TreeNode In t.Nodes
                         ' Each child must read "name:value" as ToTreeNode writes it. The text
                         ' before the first colon is the name and the text after it is the
-                        ' affinity.
+                        ' affinity; a child made by ToTreeNode keeps its UUID as its Name.
                         Dim a() As String = n.Text.Split(":"c)
-                        DirectCast(Me.OtherRelationships.Item("d"), JObject).Add(GetUUIDFromName(a(0)), CDbl(a(1)))
+                        DirectCast(Me.OtherRelationships.Item("d"), JObject).Add(GetUUIDFromNode(n, a(0)), CDbl(a(1)))
                     Next
                 ' Faction affinities ("f") are left exactly as loaded.
                 Case 13 '"现存的对门派好感度"
@@ -362,45 +369,45 @@ Public Class RelationShip
                 Select Case i
                     Case 0 '"父母"
                         For Each j As String In Me.Parent
-                            r.Nodes.Add(New TreeNode(GetNameFromUUID(j)))
+                            r.Nodes.Add(j, GetNameFromUUID(j))
                         Next
                     Case 1 '"子女"
                         For Each j As String In Me.Children
-                            r.Nodes.Add(New TreeNode(GetNameFromUUID(j)))
+                            r.Nodes.Add(j, GetNameFromUUID(j))
                         Next
                     Case 2 '"私生子"
                         For Each j As String In Me.ChildrenPrivate
-                            r.Nodes.Add(New TreeNode(GetNameFromUUID(j)))
+                            r.Nodes.Add(j, GetNameFromUUID(j))
                         Next
                     Case 3 '"兄弟姐妹"
                         For Each j As String In Me.Brother
-                            r.Nodes.Add(New TreeNode(GetNameFromUUID(j)))
+                            r.Nodes.Add(j, GetNameFromUUID(j))
                         Next
                     Case 4 '"义父母"
                         For Each j As String In Me.ParentBack
-                            r.Nodes.Add(New TreeNode(GetNameFromUUID(j)))
+                            r.Nodes.Add(j, GetNameFromUUID(j))
                         Next
                     Case 5 '"义子女"
                         For Each j As String In Me.ChildrenBack
-                            r.Nodes.Add(New TreeNode(GetNameFromUUID(j)))
+                            r.Nodes.Add(j, GetNameFromUUID(j))
                         Next
                     Case 6 '"义兄弟姐妹"
                         For Each j As String In Me.BrotherBack
-                            r.Nodes.Add(New TreeNode(GetNameFromUUID(j)))
+                            r.Nodes.Add(j, GetNameFromUUID(j))
                         Next
                     Case 7 '"夫妻"
-                        r.Nodes.Add(New TreeNode(GetNameFromUUID(Me.Married)))
+                        r.Nodes.Add(Me.Married, GetNameFromUUID(Me.Married))
                     Case 8 '"道侣"
                         For Each j As String In Me.Lover
-                            r.Nodes.Add(New TreeNode(GetNameFromUUID(j)))
+                            r.Nodes.Add(j, GetNameFromUUID(j))
                         Next
                     Case 9 '"师傅"
                         For Each j As String In Me.Master
-                            r.Nodes.Add(New TreeNode(GetNameFromUUID(j)))
+                            r.Nodes.Add(j, GetNameFromUUID(j))
                         Next
                     Case 10 '"徒弟"
                         For Each j As String In Me.Student
-                            r.Nodes.Add(New TreeNode(GetNameFromUUID(j)))
+                            r.Nodes.Add(j, GetNameFromUUID(j))
                         Next
                     Case 11 '"对主角好感度"
                         ' The Double becomes text in the current culture, and FromTreeNode reads
@@ -408,7 +415,7 @@ Public Class RelationShip
                         r.Nodes.Add(New TreeNode(Me.IntimToPlayerUnit))
                     Case 12 '"现存的对NPC好感度"
                         For Each J As JProperty In DirectCast(Me.OtherRelationships.Item("d"), JObject).Properties
-                            r.Nodes.Add(New TreeNode($"{GetNameFromUUID(J.Name)}:{J.Value}"))
+                            r.Nodes.Add(J.Name, $"{GetNameFromUUID(J.Name)}:{J.Value}")
                         Next
                     Case 13 '"现存的对门派好感度"
                 End Select
@@ -417,6 +424,7 @@ Public Class RelationShip
             Return LL.ToArray
         Catch ex As Exception
             Console.WriteLine(i)
+            Throw
         End Try
     End Function
     ''' <summary>

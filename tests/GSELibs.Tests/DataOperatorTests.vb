@@ -87,10 +87,13 @@ Public Class DataOperatorTests
 
     <Fact>
     Public Sub GeneratedUUIDsAreSixCharsOfTheAlphabet()
+        Dim ids As New List(Of String)
         For i = 1 To 20
-            Dim u As String = DataOperator.GenerateUUID()
-            Assert.Matches("^[a-zA-Z0-9]{6}$", u)
+            ids.Add(DataOperator.GenerateUUID())
+            Assert.Matches("^[a-zA-Z0-9]{6}$", ids.Last())
         Next
+        ' Ids drawn within one millisecond differ too.
+        Assert.Equal(20, ids.Distinct().Count())
     End Sub
 
     <Fact>

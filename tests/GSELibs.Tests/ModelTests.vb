@@ -18,6 +18,11 @@ Public Class ModelTests
     <Fact>
     Public Sub TreeNodesShowNamesAndComeBackAsUUIDs()
         Dim r = Relation()
+        ' A second unit named 甲 keeps its own id and affinity.
+        Dim g = Info()
+        g.GlobalUnitList.Add("cccccc", "甲")
+        r.SetGlobalInfo(g)
+        CType(r.OtherRelationships("d"), JObject).Add("cccccc", 7)
         Dim nodes As TreeNode() = r.ToTreeNode()
         Assert.Equal(13, nodes.Length)
         Assert.Equal("父母", nodes(0).Text)
@@ -32,7 +37,7 @@ Public Class ModelTests
         Assert.Equal({"bbbbbb", "aaaaaa"}, r.Children.ToArray())
         Assert.Equal("player", r.Married)
         Assert.Equal(30.0, r.IntimToPlayerUnit)
-        Assert.Equal("{""aaaaaa"":100.0}", r.OtherRelationships("d").ToString(Newtonsoft.Json.Formatting.None))
+        Assert.Equal("{""aaaaaa"":100.0,""cccccc"":7.0}", r.OtherRelationships("d").ToString(Newtonsoft.Json.Formatting.None))
         Assert.Equal("{""9"":1}", JObject.FromObject(r)("f").ToString(Newtonsoft.Json.Formatting.None))
     End Sub
 
@@ -43,9 +48,12 @@ Public Class ModelTests
         Assert.Equal("cccccc", r.Parent(0))
         Assert.True(CType(r.OtherRelationships("d"), JObject).ContainsKey("cccccc"))
         Assert.Equal({"cccccc", "bbbbbb", "zzzzzz", "player"}, r.GenerateRelationUUIDList().ToArray())
+        r.Children.Insert(0, "yyyyyy")
+        r.Children.Add("yyyyyy")
         r.RemoveIfNotContainInList(New List(Of String) From {"bbbbbb"})
         ' Parents keep their slot, other lists lose the entry.
         Assert.Equal({"", ""}, r.Parent.ToArray())
+        Assert.Equal({"bbbbbb"}, r.Children.ToArray())
         Assert.Empty(r.Lover)
         Assert.Equal("", r.Married)
         Assert.Empty(CType(r.OtherRelationships("d"), JObject).Properties)
@@ -59,7 +67,7 @@ Public Class ModelTests
     Public Sub SchoolAndUnitNames()
         Dim s = JObject.Parse("{""id"":""s1"",""values"":[""10"",""11"",""12""]}").ToObject(Of SchoolInfo)
         Dim naming As New Dictionary(Of Integer, String) From {{10, "青E"}, {11, "云"}}
-        Assert.Equal("青云(Id:12)", s.GetSchoolName(naming))
+        Assert.Equal("青E云(Id:12)", s.GetSchoolName(naming))
         Dim u = JObject.Parse("{""o"":""abc123"",""q"":{""q"":[""Li"",""Bai"",""x""]}}").ToObject(Of UnitInfo)
         Assert.Equal("LiBai", u.GetUnitName())
         Assert.Equal("abc123", u.GetUnitUUID())
