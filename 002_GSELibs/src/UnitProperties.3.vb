@@ -97,6 +97,10 @@ Partial Public Class UnitProperties
         If Not String.IsNullOrEmpty(str(1)) AndAlso str(1) = "无" Then
             _SkillMenus.Item(flb.Name).Items(0).Text = "解除装配"
             _SkillMenus.Item(flb.Name).Items(0).Enabled = False
+        ElseIf Not String.IsNullOrEmpty(str(2)) AndAlso Not _UnitSkillInfos.ContainsKey(str(2)) Then
+            ' A UUID that is not a learnt skill (the red case) can still be unequipped.
+            _SkillMenus.Item(flb.Name).Items(0).Text = $"解除装配【{str(2)}】"
+            _SkillMenus.Item(flb.Name).Items(0).Enabled = True
         ElseIf Not String.IsNullOrEmpty(str(1)) AndAlso Not String.IsNullOrEmpty(str(2)) Then
             Dim sk As SkillHelper.SkillDetail = _UnitSkillInfos(str(2))
             ' The unequip label shows the UUID instead of the equipped marker, because displayEqup

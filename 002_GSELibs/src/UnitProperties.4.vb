@@ -54,7 +54,7 @@ Partial Public Class UnitProperties
         Return DataOperator.WeaponList(DataOperator.WeaponIdxList.IndexOf(idx))
     End Function
     Private Function GetDHProperIdx(name As String) As Integer
-        Return DataOperator.WeaponIdxList(name)
+        Return DataOperator.WeaponIdxList(DataOperator.WeaponList.IndexOf(name))
     End Function
 #End Region
 
@@ -233,7 +233,7 @@ Partial Public Class UnitProperties
         ' ExistAddLucks keeps that same key.
         For i As Integer = 2 To CType(lcPlayer, JToken).Children.Count() + 1
             Dim add_luck = CType(lcPlayer, JToken)($"{i}")
-            add_lucks.Add($"{CType(add_luck("luck"), Integer)} - {IIf(_GBInfo.IDAddLuckList.ContainsKey(CType(add_luck("luck"), Integer)), _GBInfo.IDAddLuckList(CType(add_luck("luck"), Integer)), CType(add_luck("luck"), Integer))}")
+            add_lucks.Add($"{CType(add_luck("luck"), Integer)} - {If(_GBInfo.IDAddLuckList.ContainsKey(CType(add_luck("luck"), Integer)), _GBInfo.IDAddLuckList(CType(add_luck("luck"), Integer)), CType(add_luck("luck"), Integer))}")
             base_lucks.Add(CType(add_luck("luck"), Integer))
             PlayerInfo.ExistAddLucks.Add(i, CType(add_luck("luck"), Integer))
         Next
@@ -245,7 +245,7 @@ Partial Public Class UnitProperties
             ' extended entries.
             If CStr(i_id).Length = 6 And CStr(i_id).StartsWith("7") Then
                 If Not base_lucks.Contains(i_id) Then
-                    ex_add_lucks.Add($"{i_id} - {IIf(_GBInfo.IDAddLuckList.ContainsKey(i_id), _GBInfo.IDAddLuckList(i_id), i_id)}")
+                    ex_add_lucks.Add($"{i_id} - {If(_GBInfo.IDAddLuckList.ContainsKey(i_id), _GBInfo.IDAddLuckList(i_id), i_id)}")
                 End If
             End If
         Next

@@ -394,8 +394,9 @@ Partial Public Class UnitProperties
         Dim cur_max_id As Integer = GetLevelAddLuckKeyID(grade)
         Dim gradeJO As JObject = getProperty(JInfo(GetDataOrgFilenameIndex("DataWorld")), "playerLog.upGrade")
 
-        ' Below id 2 there are no upGrade keys to add or remove.
-        If cur_max_id < 2 Then
+        ' A grade outside the table (id -1) has no upGrade keys to add or remove. Id 1 has none to
+        ' add, but lowering the grade to it removes every key from "2" up.
+        If cur_max_id < 1 Then
             Return True
         End If
 

@@ -46,7 +46,7 @@ Partial Public Class UnitProperties
                             Exit For
                         End If
                     Next
-                    _UUID = DataOperator.GenerateUUID()
+                    If _UniqueUUID Then _UUID = DataOperator.GenerateUUID()
                 Loop While _UniqueUUID
 
                 _StorageIteminfoClasses.Add(New ItemInfo With {
@@ -66,7 +66,7 @@ Partial Public Class UnitProperties
                             Exit For
                         End If
                     Next
-                    _UUID = DataOperator.GenerateUUID()
+                    If _UniqueUUID Then _UUID = DataOperator.GenerateUUID()
                 Loop While _UniqueUUID
 
                 _InventoryIteminfoClasses.Add(New ItemInfo With {
@@ -238,7 +238,7 @@ Partial Public Class UnitProperties
             Dim _rightend As Integer = _leftstart + sender.Columns.Item(1).Width
             ' Only the second column accepts the inline edit: the cell's left edge must lie
             ' between the end of column 0 and the end of column 1.
-            If _Lv_HitInfo.SubItem.Bounds.Left < _leftstart OrElse _Lv_HitInfo.SubItem.Bounds.Left > _rightend Then Return
+            If _Lv_HitInfo.SubItem.Bounds.Left < _leftstart OrElse _Lv_HitInfo.SubItem.Bounds.Left >= _rightend Then Return
             _hitTextBox.Bounds = New Rectangle(_Lv_HitInfo.SubItem.Bounds.X + 7, _Lv_HitInfo.SubItem.Bounds.Y + 17, _Lv_HitInfo.SubItem.Bounds.Width + 2, _Lv_HitInfo.SubItem.Bounds.Height)
 
             _hitTextBox.Text = _Lv_HitInfo.SubItem.Text
@@ -258,9 +258,9 @@ Partial Public Class UnitProperties
         Call ModifyEnd(sender, Array.IndexOf(lv, sender.Name))
     End Sub
     Private Sub ModifyEnd(sender As TextBox, Optional lv As Integer = 0)
-        ' The text is converted to Integer implicitly, so text that is not a number throws here
-        ' before anything is written back.
-        Dim _ModiValue As Integer = sender.Text
+        ' Text that is not a number, such as an emptied box, keeps the cell's amount.
+        Dim _ModiValue As Integer
+        If Not Integer.TryParse(sender.Text, _ModiValue) Then _ModiValue = _Lv_HitInfo.SubItem.Text
         _Lv_HitInfo.SubItem.Text = _ModiValue
         sender.Hide()
         Call ModiAmount(lv, _Lv_ModiIndex, _ModiValue)
@@ -512,12 +512,13 @@ Partial Public Class UnitProperties
         ' number. _Changed has already been set above even in these cases.
         If tbRelationValue.TextLength = 0 Then Return
         If tbRelationValue.Text.Length = 1 AndAlso tbRelationValue.Text = "-" Then Return
+        ' Text that is not a number, such as "abc", is left unparsed as well.
+        If Not Double.TryParse(tbRelationValue.Text, System.Globalization.NumberStyles.Float Or System.Globalization.NumberStyles.AllowThousands, New System.Globalization.NumberFormatInfo With {.NegativeSign = "-", .NumberDecimalSeparator = "."}, Nothing) Then Return
 
         If _Editing_Relationship_Node IsNot Nothing AndAlso _Editing_Relationship_Node.Level = 1 Then
             If _Editing_Relationship_Node.Parent.Index = 11 Then
                 ' Parsing uses an explicit format, so "." is always the decimal separator whatever
-                ' the current culture: "-1.5" gives -1.5. Text that is not a number, such as
-                ' "abc", throws a FormatException.
+                ' the current culture: "-1.5" gives -1.5.
                 Dim _TransitionalValue As Double = Double.Parse(tbRelationValue.Text, New System.Globalization.NumberFormatInfo With {
                     .NegativeSign = "-",
                     .NumberDecimalSeparator = "."

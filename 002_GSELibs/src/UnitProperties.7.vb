@@ -89,9 +89,10 @@ Partial Public Class UnitProperties
                     _RelationShip.Student(relationship_node_index) = _GBInfo.GlobalUnitUUIDIndex(_UnitIndex)
                 End If
             Case 12
-                Dim old_one_param = _Editing_Relationship_Node.Text.Split(New Char() {":"c})
+                ' The entry's UUID is read by the node's position, as AfterSelect shows it.
+                Dim old_one As String = DirectCast(_RelationShip.OtherRelationships("d"), JObject).Properties.ElementAtOrDefault(relationship_node_index).Name
                 If Not CheckContainsKey(_RelationShip.OtherRelationships.Item("d"), _GBInfo.GlobalUnitUUIDIndex(_UnitIndex)) Then
-                    ChangeNowRelation(old_one_param(0), _GBInfo.GlobalUnitUUIDIndex(_UnitIndex))
+                    ChangeNowRelation(old_one, _GBInfo.GlobalUnitUUIDIndex(_UnitIndex))
                 Else
                     MsgBox($"已存在相同角色", vbOKOnly, "创世")
                     Return
@@ -163,10 +164,9 @@ Partial Public Class UnitProperties
                     _RelationShip.Student.RemoveAt(relationship_node_index)
                 End If
             Case 12
-                Dim old_one_param = _Editing_Relationship_Node.Text.Split(New Char() {":"c})
-                old_uuid = _RelationShip.GetUUIDFromName(old_one_param(0))
+                old_uuid = DirectCast(_RelationShip.OtherRelationships("d"), JObject).Properties.ElementAtOrDefault(relationship_node_index).Name
 
-                CType(CType(_RelationShip.OtherRelationships.Item("d"), JObject).Property($"{_RelationShip.GetUUIDFromName(old_one_param(0))}"), JToken).Remove()
+                CType(CType(_RelationShip.OtherRelationships.Item("d"), JObject).Property($"{old_uuid}"), JToken).Remove()
             Case Else
                 old_uuid = ""
         End Select

@@ -417,7 +417,7 @@ Partial Public Class UnitProperties
                             Exit For
                         End If
                     Next
-                    tmpUUID = GenerateUUID()
+                    If bUUIDAlreadyExist Then tmpUUID = GenerateUUID()
                 Loop Until Not bUUIDAlreadyExist
                 NewDH.q = tmpUUID
                 NewDH.w = rets

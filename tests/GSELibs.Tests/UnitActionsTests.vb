@@ -17,6 +17,11 @@ Public Class UnitActionsTests
                          Assert.True(UnitHost.KeyPress(inline, "x"c))
                          Assert.False(inline.Visible)
                          Assert.Equal("12", inventory.Items(0).SubItems(1).Text)
+                         ' An emptied box keeps the amount.
+                         UnitHost.DoubleClick(inventory, cell.X + 2, cell.Y + 2)
+                         inline.Text = String.Empty
+                         Assert.True(UnitHost.KeyPress(inline, "x"c))
+                         Assert.Equal("12", inventory.Items(0).SubItems(1).Text)
                          Dim cata = h.Ctl(Of TabControl)("tcItemCata")
                          h.Ctl(Of ListBox)("lbItemCata_0").SelectedIndex = 0
                          h.Ctl(Of TextBox)("tbAddItemAmount").Text = "3"
@@ -71,9 +76,15 @@ Public Class UnitActionsTests
     <Fact>
     Public Sub SkillsAreLearntEquippedEditedAndForgotten()
         UnitHost.Run(Sub()
-                         Dim h As New UnitHost()
+                         Dim h As New UnitHost(edit:=Sub(s) s(GameSaveOperator.FileNames.DataUnit).SelectToken("allUnit.pl0001")("a") = "zzzzzz")
                          h.Tab(3)
                          Dim skills = h.Ctl(Of ListBox)("lbSkills")
+                         ' An equipped id that is not learnt shows red and can be unequipped.
+                         Dim stale = h.Ctl(Of ElriVelSplitButton)("flbLeft")
+                         Assert.Equal(Drawing.Color.Red, stale.ForeColor)
+                         Assert.Equal("解除装配【zzzzzz】", stale.ContextMenuStrip.Items(0).Text)
+                         stale.ContextMenuStrip.Items(0).PerformClick()
+                         Assert.Equal(String.Empty, h.UnitJson("pl0001")("a").ToString)
                          ' 学习新技能 without a chosen skill is cancelled.
                          Dim seen = UnitHost.Dialogs(Sub() h.Ctl(Of Button)("btnAddSkill").PerformClick(), UnitHost.Press("确定"))
                          Assert.Equal("因未选择技能信息，技能生成已取消", seen(1))
@@ -144,6 +155,8 @@ Public Class UnitActionsTests
                          ' The affinity of the first NPC.
                          tree.SelectedNode = tree.Nodes(12).Nodes(0)
                          h.Ctl(Of TextBox)("tbRelationValue").Text = "250"
+                         ' Text that is no number leaves the value as it was.
+                         h.Ctl(Of TextBox)("tbRelationValue").Text = "250x"
                          h.Apply()
                          Dim x = h.UnitJson("pl0001")("x")
                          Assert.Equal("un0004", x("i").ToString)
@@ -181,12 +194,15 @@ Public Class UnitActionsTests
                          UnitHost.Dialogs(Sub() h.RelationMenu("tsmiRemoveRelation").PerformClick(), UnitHost.Press("Yes"))
                          Assert.False(replace.Enabled)
                          Assert.Equal(String.Empty, h.Ctl(Of TextBox)("tbRelationUUID").Text)
+                         ' 替换 of an affinity entry renames that entry.
+                         tree.SelectedNode = tree.Nodes(12).Nodes(1)
+                         UnitHost.Dialogs(Sub() replace.PerformClick(), UnitHost.Pick("un0002"))
                          h.Apply()
                          Dim x = h.UnitJson("pl0001")("x")
                          Assert.Equal({"", ""}, x("q").Select(Function(t) t.ToString).ToArray())
                          Assert.Empty(x("t"))
                          Assert.Equal("un0003", x("i").ToString)
-                         Assert.Equal({"un0003", "un0004"}, CType(x("d"), JObject).Properties.Select(Function(p) p.Name).ToArray())
+                         Assert.Equal({"un0003", "un0002"}, CType(x("d"), JObject).Properties.Select(Function(p) p.Name).ToArray())
                      End Sub)
     End Sub
 End Class

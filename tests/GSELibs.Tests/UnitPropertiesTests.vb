@@ -51,10 +51,17 @@ Public Class UnitPropertiesTests
     <Fact>
     Public Sub AddLucksAreReplacedInUpGradeAndQn()
         UnitHost.Run(Sub()
-                         Dim h As New UnitHost()
+                         ' Ids missing from the add-luck table are shown as they are.
+                         Dim h As New UnitHost(edit:=Sub(s)
+                                                         s(GameSaveOperator.FileNames.DataWorld).SelectToken("playerLog.upGrade.3")("luck") = 700998
+                                                         s(GameSaveOperator.FileNames.DataUnit).SelectToken("allUnit.pl0001.q.qn[1]")("q") = 700998
+                                                         s(GameSaveOperator.FileNames.DataUnit).SelectToken("allUnit.pl0001.q.qn[7]")("q") = 700999
+                                                     End Sub)
+                         Assert.Equal("700998 - 700998", h.Ctl(Of ComboBox)("cbAddLuck_1").Text)
                          h.Ctl(Of ComboBox)("cbAddLuck_0").SelectedItem = "700011 - 剑心一重"
                          h.Ctl(Of ComboBox)("cbAddLuck_2").Text = "700021"
                          Dim ext = h.Ctl(Of ListBox)("lbExtendedAddLucks")
+                         Assert.Equal({"700999 - 700999"}, ext.Items.Cast(Of Object).ToArray())
                          ext.SelectedIndex = 0
                          h.Ctl(Of Button)("btnRemoveSelExtendedAddLuck").PerformClick()
                          h.Ctl(Of ComboBox)("cbExtendedAddLuck").Text = "700041 - 天眷"
@@ -65,7 +72,7 @@ Public Class UnitPropertiesTests
                          Assert.Equal(700021, CInt(upGrade("4")("luck")))
                          Assert.Equal(700001, CInt(upGrade("5")("luck")))
                          Dim qn = h.UnitJson("pl0001").SelectToken("q.qn").Select(Function(t) CInt(t("q"))).ToArray()
-                         Assert.Equal({700011, 700022, 700021, 700001, 700001, 700001, 700001, 700041}, qn)
+                         Assert.Equal({700011, 700998, 700021, 700001, 700001, 700001, 700001, 700041}, qn)
                          ' The reload shows what was written.
                          Assert.Equal("700011 - 剑心一重", h.Ctl(Of ComboBox)("cbAddLuck_0").Text)
                          Assert.Equal({"700041 - 天眷"}, ext.Items.Cast(Of Object).ToArray())
@@ -117,6 +124,10 @@ Public Class UnitPropertiesTests
                          Assert.False(unit.ContainsKey("n"))
                          Assert.Equal({"2", "3", "4"}, CType(h.Save(GameSaveOperator.FileNames.DataWorld).SelectToken("playerLog.upGrade"), JObject).Properties.Select(Function(p) p.Name).ToArray())
                          Assert.False(h.Ctl(Of GroupBox)("gbDH").Enabled)
+                         ' Down to grade 1, no upGrade key is left.
+                         h.Ctl(Of ComboBox)("cbLevels").SelectedIndex = 0
+                         h.Apply()
+                         Assert.Empty(CType(h.Save(GameSaveOperator.FileNames.DataWorld).SelectToken("playerLog.upGrade"), JObject).Properties)
                      End Sub)
     End Sub
 
