@@ -124,7 +124,7 @@ Partial Public Class UnitProperties
     ''' </summary>
     Private Function ChangeUnitTrails(ByRef J As List(Of JObject)) As Boolean
         Dim ret As Boolean = True
-        For Each t In {Tuple.Create("f", ComboFieldF, _GBInfo.IDinTrailList), Tuple.Create("g", ComboFieldG, _GBInfo.IDoutTrailList), Tuple.Create("h", ComboFieldH, _GBInfo.IDoutTrailList)}
+        For Each t In {Tuple.Create("f", cbInTrail, _GBInfo.IDinTrailList), Tuple.Create("g", cbOutTrail1, _GBInfo.IDoutTrailList), Tuple.Create("h", cbOutTrail2, _GBInfo.IDoutTrailList)}
             If t.Item2.SelectedIndex >= 0 Then ret = ret And changeKeyValue(J(GetDataOrgFilenameIndex("DataUnit")), UnitPath(".q"), t.Item1, t.Item3.Keys.ToArray()(t.Item2.SelectedIndex))
         Next
         Return ret
@@ -139,7 +139,7 @@ Partial Public Class UnitProperties
     ''' </summary>
     Private Function ChangeUnitHobby(ByRef J As List(Of JObject)) As Boolean
         Dim ret As Boolean = True
-        Dim choices = {InfoChoice1, InfoChoice2, InfoChoice3}
+        Dim choices = {cbHobby1, cbHobby2, cbHobby3}
         For i = 0 To 2
             If choices(i).SelectedIndex >= 0 Then ret = ret And changeArrayItem(J(GetDataOrgFilenameIndex("DataUnit")), UnitPath(".q.qv"), {i}, New JArray(choices(i).SelectedIndex + 201))
         Next

@@ -169,12 +169,12 @@ Partial Public Class UnitProperties
         If _Calc_Age.Contains(sender.Name) Then CalcRealAge()
     End Sub
     Private Sub CalcRealAge()
-        If IsNumeric(TextFieldY.Text.Trim) AndAlso CInt(TextFieldY.Text) >= 0 Then
+        If IsNumeric(tbAgeMonths.Text.Trim) AndAlso CInt(tbAgeMonths.Text) >= 0 Then
             ' Months are converted to whole years by integer division, e.g. 250 \ 12 = 20.
-            tbAge.Text = String.Format("{0}", CInt(TextFieldY.Text) \ 12)
+            tbAge.Text = String.Format("{0}", CInt(tbAgeMonths.Text) \ 12)
         End If
-        If IsNumeric(TextFieldU.Text.Trim) AndAlso CInt(TextFieldU.Text) >= 0 Then
-            tbTotalAge.Text = String.Format("{0}", CInt(TextFieldU.Text) \ 12)
+        If IsNumeric(tbTotalAgeMonths.Text.Trim) AndAlso CInt(tbTotalAgeMonths.Text) >= 0 Then
+            tbTotalAge.Text = String.Format("{0}", CInt(tbTotalAgeMonths.Text) \ 12)
         End If
     End Sub
     Private Sub SetCBChanged(sender As ComboBox, e As EventArgs)
@@ -185,11 +185,11 @@ Partial Public Class UnitProperties
         If sender.Name = "cbLevels" Then
             ' _Orginal_Grade_Index is 1-based while SelectedIndex is 0-based, hence the -1.
             If Not sender.SelectedIndex = _Orginal_Grade_Index - 1 Then _Grade_Changed = True
-            ' Index 26 is grade 27, which unlocks AttributeCombo; index 29 is grade 30, which
+            ' Index 26 is grade 27, which unlocks cbSH; index 29 is grade 30, which
             ' unlocks gbDH and gbDL. These only unlock when the original grade was at or below the
             ' threshold.
             If _Orginal_Grade_Index <= 26 And sender.SelectedIndex >= 26 Then
-                AttributeCombo.Enabled = True
+                cbSH.Enabled = True
                 _Is_SHEnabled = True
             End If
             If _Orginal_Grade_Index <= 29 And sender.SelectedIndex >= 29 Then
@@ -206,7 +206,7 @@ Partial Public Class UnitProperties
                 _Is_DHEnabled = False
             End If
             If sender.SelectedIndex + 1 < 27 Then
-                AttributeCombo.Enabled = False
+                cbSH.Enabled = False
                 _Is_SHEnabled = False
             End If
         End If

@@ -154,15 +154,15 @@ Partial Public Class UnitProperties
             If DataOperator.checkKeyExist(J(Common.GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), $"allUnit.{_UnitIdentity}", "b") Then
                 Dim tObj4 As SHInfo = CType(DataOperator.getProperty(J(Common.GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), $"allUnit.{_UnitIdentity}", "b"), JObject).ToObject(Of SHInfo)
                 _Orginal_SH_Index = tObj4.index
-                AttributeCombo.SelectedIndex = tObj4.index
-                AttributeCombo.Enabled = True
+                cbSH.SelectedIndex = tObj4.index
+                cbSH.Enabled = True
                 _Is_SHEnabled = True
             Else
-                AttributeCombo.Enabled = False
+                cbSH.Enabled = False
                 _Is_SHEnabled = False
             End If
         Else
-            AttributeCombo.Enabled = False
+            cbSH.Enabled = False
             _Is_SHEnabled = False
         End If
 
@@ -205,8 +205,8 @@ Partial Public Class UnitProperties
         Next
     End Sub
     Private Sub LoadUnitExtraData(ByRef J As List(Of JObject))
-        InfoValueO.Text = DataOperator.getProperty(J(Common.GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), $"allUnit.{_UnitIdentity}.q", "o")
-        InfoValueP.Text = DataOperator.getProperty(J(Common.GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), $"allUnit.{_UnitIdentity}.q", "p")
+        tbRighteousAlignment.Text = DataOperator.getProperty(J(Common.GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), $"allUnit.{_UnitIdentity}.q", "o")
+        tbDemonAlignment.Text = DataOperator.getProperty(J(Common.GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), $"allUnit.{_UnitIdentity}.q", "p")
         tbCurrX.Text = DataOperator.getProperty(J(Common.GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), $"allUnit.{_UnitIdentity}", "t")
         tbCurrY.Text = DataOperator.getProperty(J(Common.GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), $"allUnit.{_UnitIdentity}", "y")
     End Sub
@@ -282,9 +282,9 @@ Partial Public Class UnitProperties
 
         ' Selection follows the key order of each list, so the combo items must be in that same
         ' order. An unknown id gives index -1, which leaves nothing selected.
-        ComboFieldF.SelectedIndex = Array.IndexOf(_GBInfo.IDinTrailList.Keys.ToArray, qf)
-        ComboFieldG.SelectedIndex = Array.IndexOf(_GBInfo.IDoutTrailList.Keys.ToArray, qg)
-        ComboFieldH.SelectedIndex = Array.IndexOf(_GBInfo.IDoutTrailList.Keys.ToArray, qh)
+        cbInTrail.SelectedIndex = Array.IndexOf(_GBInfo.IDinTrailList.Keys.ToArray, qf)
+        cbOutTrail1.SelectedIndex = Array.IndexOf(_GBInfo.IDoutTrailList.Keys.ToArray, qg)
+        cbOutTrail2.SelectedIndex = Array.IndexOf(_GBInfo.IDoutTrailList.Keys.ToArray, qh)
     End Sub
     Private Sub LoadUnitGender(ByRef J As List(Of JObject))
         Dim tObjectFact = DataOperator.getProperty(J(Common.GameSaveOperator.GetDataOrgFilenameIndex("DataUnit")), $"allUnit.{_UnitIdentity}.q.r")
@@ -306,9 +306,9 @@ Partial Public Class UnitProperties
         Dim arrayH = TryCast(tObject, JArray)
 
         ' Hobby ids start at 201, so 201 selects index 0. qv must hold at least three entries.
-        InfoChoice1.SelectedIndex = CInt(arrayH(0).ToString) - 201
-        InfoChoice2.SelectedIndex = CInt(arrayH(1).ToString) - 201
-        InfoChoice3.SelectedIndex = CInt(arrayH(2).ToString) - 201
+        cbHobby1.SelectedIndex = CInt(arrayH(0).ToString) - 201
+        cbHobby2.SelectedIndex = CInt(arrayH(1).ToString) - 201
+        cbHobby3.SelectedIndex = CInt(arrayH(2).ToString) - 201
     End Sub
 #End Region
 End Class

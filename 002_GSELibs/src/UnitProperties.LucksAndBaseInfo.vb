@@ -43,12 +43,12 @@ Partial Public Class UnitProperties
         ' Teleport is always off when the panel loads, so a stale target is never applied.
         cbTeleport.Checked = False
 
-        ComboFieldF.Items.AddRange(_GBInfo.GlobalInTrailList.ToArray())
-        ComboFieldG.Items.AddRange(_GBInfo.GlobalOutTrailList.ToArray())
-        ComboFieldH.Items.AddRange(_GBInfo.GlobalOutTrailList.ToArray())
-        InfoChoice1.Items.AddRange(_GBInfo.GlobalHobbyList.ToArray())
-        InfoChoice2.Items.AddRange(_GBInfo.GlobalHobbyList.ToArray())
-        InfoChoice3.Items.AddRange(_GBInfo.GlobalHobbyList.ToArray())
+        cbInTrail.Items.AddRange(_GBInfo.GlobalInTrailList.ToArray())
+        cbOutTrail1.Items.AddRange(_GBInfo.GlobalOutTrailList.ToArray())
+        cbOutTrail2.Items.AddRange(_GBInfo.GlobalOutTrailList.ToArray())
+        cbHobby1.Items.AddRange(_GBInfo.GlobalHobbyList.ToArray())
+        cbHobby2.Items.AddRange(_GBInfo.GlobalHobbyList.ToArray())
+        cbHobby3.Items.AddRange(_GBInfo.GlobalHobbyList.ToArray())
         cbLucks.Items.AddRange(_GBInfo.GlobalLuckList.ToArray())
         cbExtendedAddLuck.Items.AddRange(_GBInfo.GlobalAddLuckList.ToArray())
 
@@ -108,7 +108,7 @@ Partial Public Class UnitProperties
         AddHandler lbSkills.DrawItem, AddressOf LB_DrawItem
 
 
-        AttributeCombo.Items.AddRange(DataOperator.SHLists.ToArray())
+        cbSH.Items.AddRange(DataOperator.SHLists.ToArray())
         cbGender.DropDownWidth = DropDownWidth(cbGender)
 
 
@@ -315,13 +315,13 @@ Partial Public Class UnitProperties
         End If
         ' This runs after FixGradeChangeFunction. It only edits "b" when both the old and the
         ' new grade are 27 or more. When the grade has just crossed up past 26, the default
-        ' "b" written there is kept, and AttributeCombo is not applied on top of it.
+        ' "b" written there is kept, and cbSH is not applied on top of it.
         If _Is_SHEnabled AndAlso cbLevels.SelectedIndex + 1 >= 27 AndAlso _Orginal_Grade_Index >= 27 Then
             ' The existing "b" is read and only its index is replaced, so every other field in
-            ' it is kept. AttributeCombo's order must match DataOperator.SHLists, because the
+            ' it is kept. cbSH's order must match DataOperator.SHLists, because the
             ' selected position is stored as the index.
             Dim shpInfo As SHInfo = getProperty(J(GetDataOrgFilenameIndex("DataUnit")), $"allUnit.{_UnitIdentity}", "b").DeepClone().ToObject(Of SHInfo)()
-            shpInfo.index = AttributeCombo.SelectedIndex
+            shpInfo.index = cbSH.SelectedIndex
 
             Dim jt As JToken = JToken.FromObject(shpInfo).DeepClone()
             ret = ret And replacePropertyWithExistCheck(J(GetDataOrgFilenameIndex("DataUnit")), $"allUnit.{_UnitIdentity}", "b", jt)
@@ -465,8 +465,8 @@ Partial Public Class UnitProperties
             End If
         Next
 
-        params.Add("o", CInt(InfoValueO.Text))
-        params.Add("p", CInt(InfoValueP.Text))
+        params.Add("o", CInt(tbRighteousAlignment.Text))
+        params.Add("p", CInt(tbDemonAlignment.Text))
 
 
         ' The Keys and Values of a Dictionary enumerate in matching order, so each value stays

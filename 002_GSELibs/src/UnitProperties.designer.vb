@@ -11,7 +11,7 @@ Partial Class UnitProperties
         Me.tcMain = New System.Windows.Forms.TabControl()
         Me.tpProperties = New System.Windows.Forms.TabPage()
         Me.gbExtra = New System.Windows.Forms.GroupBox()
-        Me.AttributeCombo = New System.Windows.Forms.ComboBox()
+        Me.cbSH = New System.Windows.Forms.ComboBox()
         Me.Label100 = New System.Windows.Forms.Label()
         Me.tbSchool = New System.Windows.Forms.TextBox()
         Me.Label94 = New System.Windows.Forms.Label()
@@ -33,9 +33,9 @@ Partial Class UnitProperties
         Me.root_y = New System.Windows.Forms.TextBox()
         Me.root_t = New System.Windows.Forms.TextBox()
         Me.Label56 = New System.Windows.Forms.Label()
-        Me.InfoValueP = New System.Windows.Forms.TextBox()
+        Me.tbDemonAlignment = New System.Windows.Forms.TextBox()
         Me.Label60 = New System.Windows.Forms.Label()
-        Me.InfoValueO = New System.Windows.Forms.TextBox()
+        Me.tbRighteousAlignment = New System.Windows.Forms.TextBox()
         Me.Label61 = New System.Windows.Forms.Label()
         Me.gbExtendedAddLucks = New System.Windows.Forms.GroupBox()
         Me.btnRemoveSelExtendedAddLuck = New System.Windows.Forms.Button()
@@ -44,13 +44,13 @@ Partial Class UnitProperties
         Me.lbExtendedAddLucks = New System.Windows.Forms.ListBox()
         Me.cbEnableExtendedAddLucks = New System.Windows.Forms.CheckBox()
         Me.gbSetting = New System.Windows.Forms.GroupBox()
-        Me.InfoChoice3 = New System.Windows.Forms.ComboBox()
-        Me.InfoChoice2 = New System.Windows.Forms.ComboBox()
-        Me.InfoChoice1 = New System.Windows.Forms.ComboBox()
+        Me.cbHobby3 = New System.Windows.Forms.ComboBox()
+        Me.cbHobby2 = New System.Windows.Forms.ComboBox()
+        Me.cbHobby1 = New System.Windows.Forms.ComboBox()
         Me.Label57 = New System.Windows.Forms.Label()
-        Me.ComboFieldH = New System.Windows.Forms.ComboBox()
-        Me.ComboFieldG = New System.Windows.Forms.ComboBox()
-        Me.ComboFieldF = New System.Windows.Forms.ComboBox()
+        Me.cbOutTrail2 = New System.Windows.Forms.ComboBox()
+        Me.cbOutTrail1 = New System.Windows.Forms.ComboBox()
+        Me.cbInTrail = New System.Windows.Forms.ComboBox()
         Me.lblDisposition = New System.Windows.Forms.Label()
         Me.tbLastNameOld = New System.Windows.Forms.TextBox()
         Me.tbFirstNameOld = New System.Windows.Forms.TextBox()
@@ -60,100 +60,100 @@ Partial Class UnitProperties
         Me.Label1 = New System.Windows.Forms.Label()
         Me.gbBase = New System.Windows.Forms.GroupBox()
         Me.Label101 = New System.Windows.Forms.Label()
-        Me.AmountBox = New System.Windows.Forms.TextBox()
-        Me.InfoValueA = New System.Windows.Forms.TextBox()
+        Me.tbDaoPoint = New System.Windows.Forms.TextBox()
+        Me.tbReputation = New System.Windows.Forms.TextBox()
         Me.Label58 = New System.Windows.Forms.Label()
-        Me.InfoValueI = New System.Windows.Forms.TextBox()
+        Me.tbCharm = New System.Windows.Forms.TextBox()
         Me.Label59 = New System.Windows.Forms.Label()
         Me.tbTotalAge = New System.Windows.Forms.TextBox()
         Me.tbAge = New System.Windows.Forms.TextBox()
         Me.Label55 = New System.Windows.Forms.Label()
-        Me.InfoValueWw = New System.Windows.Forms.TextBox()
+        Me.tbMineralMaterial = New System.Windows.Forms.TextBox()
         Me.Label49 = New System.Windows.Forms.Label()
-        Me.InfoValueWq = New System.Windows.Forms.TextBox()
+        Me.tbHerbMaterial = New System.Windows.Forms.TextBox()
         Me.Label50 = New System.Windows.Forms.Label()
-        Me.InfoValueQz = New System.Windows.Forms.TextBox()
+        Me.tbTalismanCrafting = New System.Windows.Forms.TextBox()
         Me.Label51 = New System.Windows.Forms.Label()
-        Me.InfoValueQl = New System.Windows.Forms.TextBox()
+        Me.tbFengShui = New System.Windows.Forms.TextBox()
         Me.Label52 = New System.Windows.Forms.Label()
-        Me.InfoValueQk = New System.Windows.Forms.TextBox()
+        Me.tbForging = New System.Windows.Forms.TextBox()
         Me.Label53 = New System.Windows.Forms.Label()
-        Me.InfoValueQj = New System.Windows.Forms.TextBox()
+        Me.tbAlchemy = New System.Windows.Forms.TextBox()
         Me.Label54 = New System.Windows.Forms.Label()
-        Me.InfoValueQp = New System.Windows.Forms.TextBox()
+        Me.tbWoodRoot = New System.Windows.Forms.TextBox()
         Me.Label43 = New System.Windows.Forms.Label()
-        Me.InfoValueQo = New System.Windows.Forms.TextBox()
+        Me.tbEarthRoot = New System.Windows.Forms.TextBox()
         Me.Label44 = New System.Windows.Forms.Label()
-        Me.InfoValueQi = New System.Windows.Forms.TextBox()
+        Me.tbWindRoot = New System.Windows.Forms.TextBox()
         Me.Label45 = New System.Windows.Forms.Label()
-        Me.InfoValueQu = New System.Windows.Forms.TextBox()
+        Me.tbThunderRoot = New System.Windows.Forms.TextBox()
         Me.Label46 = New System.Windows.Forms.Label()
-        Me.InfoValueQy = New System.Windows.Forms.TextBox()
+        Me.tbWaterRoot = New System.Windows.Forms.TextBox()
         Me.Label47 = New System.Windows.Forms.Label()
-        Me.InfoValueQt = New System.Windows.Forms.TextBox()
+        Me.tbFireRoot = New System.Windows.Forms.TextBox()
         Me.Label48 = New System.Windows.Forms.Label()
-        Me.InfoValueQh = New System.Windows.Forms.TextBox()
+        Me.tbFingerTech = New System.Windows.Forms.TextBox()
         Me.Label41 = New System.Windows.Forms.Label()
-        Me.InfoValueQg = New System.Windows.Forms.TextBox()
+        Me.tbPalmTech = New System.Windows.Forms.TextBox()
         Me.Label42 = New System.Windows.Forms.Label()
-        Me.InfoValueQf = New System.Windows.Forms.TextBox()
+        Me.tbFistTech = New System.Windows.Forms.TextBox()
         Me.Label39 = New System.Windows.Forms.Label()
-        Me.InfoValueQa = New System.Windows.Forms.TextBox()
+        Me.tbSwordTech = New System.Windows.Forms.TextBox()
         Me.Label40 = New System.Windows.Forms.Label()
-        Me.InfoValueQs = New System.Windows.Forms.TextBox()
+        Me.tbSpearTech = New System.Windows.Forms.TextBox()
         Me.Label38 = New System.Windows.Forms.Label()
-        Me.InfoValueQd = New System.Windows.Forms.TextBox()
+        Me.tbBladeTech = New System.Windows.Forms.TextBox()
         Me.Label37 = New System.Windows.Forms.Label()
-        Me.TextFieldQq = New System.Windows.Forms.TextBox()
+        Me.tbCritDamageResistance = New System.Windows.Forms.TextBox()
         Me.Label35 = New System.Windows.Forms.Label()
-        Me.TextFieldEight = New System.Windows.Forms.TextBox()
+        Me.tbCritDamage = New System.Windows.Forms.TextBox()
         Me.Label36 = New System.Windows.Forms.Label()
-        Me.TextFieldQw = New System.Windows.Forms.TextBox()
+        Me.tbMoveSpeed = New System.Windows.Forms.TextBox()
         Me.Label33 = New System.Windows.Forms.Label()
-        Me.TextFieldNine = New System.Windows.Forms.TextBox()
+        Me.tbCritResistance = New System.Windows.Forms.TextBox()
         Me.Label34 = New System.Windows.Forms.Label()
-        Me.InfoValue7 = New System.Windows.Forms.TextBox()
+        Me.tbCritChance = New System.Windows.Forms.TextBox()
         Me.Label31 = New System.Windows.Forms.Label()
-        Me.InfoValueQr = New System.Windows.Forms.TextBox()
+        Me.tbRootResistance = New System.Windows.Forms.TextBox()
         Me.Label32 = New System.Windows.Forms.Label()
-        Me.InfoValueQe = New System.Windows.Forms.TextBox()
+        Me.tbTechniqueResistance = New System.Windows.Forms.TextBox()
         Me.Label29 = New System.Windows.Forms.Label()
-        Me.InfoValue3 = New System.Windows.Forms.TextBox()
+        Me.tbFootPower = New System.Windows.Forms.TextBox()
         Me.Label30 = New System.Windows.Forms.Label()
-        Me.InfoValue2 = New System.Windows.Forms.TextBox()
+        Me.tbDefense = New System.Windows.Forms.TextBox()
         Me.Label28 = New System.Windows.Forms.Label()
-        Me.InfoValue1 = New System.Windows.Forms.TextBox()
+        Me.tbAttack = New System.Windows.Forms.TextBox()
         Me.Label27 = New System.Windows.Forms.Label()
-        Me.TextFieldK = New System.Windows.Forms.TextBox()
+        Me.tbComprehension = New System.Windows.Forms.TextBox()
         Me.Label26 = New System.Windows.Forms.Label()
-        Me.TextFieldFour = New System.Windows.Forms.TextBox()
+        Me.tbLuck = New System.Windows.Forms.TextBox()
         Me.Label25 = New System.Windows.Forms.Label()
-        Me.TextFieldM = New System.Windows.Forms.TextBox()
-        Me.TextFieldN = New System.Windows.Forms.TextBox()
+        Me.tbMindMax = New System.Windows.Forms.TextBox()
+        Me.tbMind = New System.Windows.Forms.TextBox()
         Me.Label23 = New System.Windows.Forms.Label()
         Me.Label24 = New System.Windows.Forms.Label()
-        Me.TextFieldB = New System.Windows.Forms.TextBox()
-        Me.TextFieldV = New System.Windows.Forms.TextBox()
+        Me.tbSpiritMax = New System.Windows.Forms.TextBox()
+        Me.tbSpirit = New System.Windows.Forms.TextBox()
         Me.Label21 = New System.Windows.Forms.Label()
         Me.Label22 = New System.Windows.Forms.Label()
-        Me.TextFieldC = New System.Windows.Forms.TextBox()
-        Me.TextFieldX = New System.Windows.Forms.TextBox()
+        Me.tbStaminaMax = New System.Windows.Forms.TextBox()
+        Me.tbStamina = New System.Windows.Forms.TextBox()
         Me.Label19 = New System.Windows.Forms.Label()
         Me.Label20 = New System.Windows.Forms.Label()
-        Me.TextFieldSix = New System.Windows.Forms.TextBox()
-        Me.TextFieldFive = New System.Windows.Forms.TextBox()
+        Me.tbEnergyMax = New System.Windows.Forms.TextBox()
+        Me.tbEnergy = New System.Windows.Forms.TextBox()
         Me.Label17 = New System.Windows.Forms.Label()
         Me.Label18 = New System.Windows.Forms.Label()
-        Me.TextFieldZ = New System.Windows.Forms.TextBox()
-        Me.TextFieldL = New System.Windows.Forms.TextBox()
+        Me.tbHealthMax = New System.Windows.Forms.TextBox()
+        Me.tbHealth = New System.Windows.Forms.TextBox()
         Me.Label15 = New System.Windows.Forms.Label()
         Me.Label16 = New System.Windows.Forms.Label()
-        Me.TextFieldQc = New System.Windows.Forms.TextBox()
-        Me.TextFieldQx = New System.Windows.Forms.TextBox()
+        Me.tbMoodMax = New System.Windows.Forms.TextBox()
+        Me.tbMood = New System.Windows.Forms.TextBox()
         Me.Label13 = New System.Windows.Forms.Label()
         Me.Label14 = New System.Windows.Forms.Label()
-        Me.TextFieldU = New System.Windows.Forms.TextBox()
-        Me.TextFieldY = New System.Windows.Forms.TextBox()
+        Me.tbTotalAgeMonths = New System.Windows.Forms.TextBox()
+        Me.tbAgeMonths = New System.Windows.Forms.TextBox()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.gbAddLuck = New System.Windows.Forms.GroupBox()
@@ -252,13 +252,13 @@ Partial Class UnitProperties
         Me.gbBattleAppearance = New System.Windows.Forms.GroupBox()
         Me.cbBattleAppearanceGender = New System.Windows.Forms.ComboBox()
         Me.Label86 = New System.Windows.Forms.Label()
-        Me.WeaponTypeBox = New System.Windows.Forms.TextBox()
+        Me.w_t = New System.Windows.Forms.TextBox()
         Me.Label84 = New System.Windows.Forms.Label()
-        Me.WeaponElementBox = New System.Windows.Forms.TextBox()
+        Me.w_e = New System.Windows.Forms.TextBox()
         Me.Label83 = New System.Windows.Forms.Label()
-        Me.WeaponWeightBox = New System.Windows.Forms.TextBox()
+        Me.w_w = New System.Windows.Forms.TextBox()
         Me.Label82 = New System.Windows.Forms.Label()
-        Me.WeaponRangeBox = New System.Windows.Forms.TextBox()
+        Me.w_r = New System.Windows.Forms.TextBox()
         Me.Label81 = New System.Windows.Forms.Label()
         Me.gbUnitAppearance = New System.Windows.Forms.GroupBox()
         Me.e_g = New System.Windows.Forms.TextBox()
@@ -267,13 +267,13 @@ Partial Class UnitProperties
         Me.Label63 = New System.Windows.Forms.Label()
         Me.cbBaseAppearanceGender = New System.Windows.Forms.ComboBox()
         Me.Label85 = New System.Windows.Forms.Label()
-        Me.EquipDefenseBox = New System.Windows.Forms.TextBox()
+        Me.e_d = New System.Windows.Forms.TextBox()
         Me.Label80 = New System.Windows.Forms.Label()
-        Me.EquipPowerBox = New System.Windows.Forms.TextBox()
+        Me.e_p = New System.Windows.Forms.TextBox()
         Me.Label79 = New System.Windows.Forms.Label()
-        Me.EquipAgilityBox = New System.Windows.Forms.TextBox()
+        Me.e_a = New System.Windows.Forms.TextBox()
         Me.Label78 = New System.Windows.Forms.Label()
-        Me.EquipTypeBox = New System.Windows.Forms.TextBox()
+        Me.e_t = New System.Windows.Forms.TextBox()
         Me.Label77 = New System.Windows.Forms.Label()
         Me.e_i = New System.Windows.Forms.TextBox()
         Me.Label76 = New System.Windows.Forms.Label()
@@ -287,7 +287,7 @@ Partial Class UnitProperties
         Me.Label72 = New System.Windows.Forms.Label()
         Me.e_r = New System.Windows.Forms.TextBox()
         Me.Label66 = New System.Windows.Forms.Label()
-        Me.EquipWeightBox = New System.Windows.Forms.TextBox()
+        Me.e_w = New System.Windows.Forms.TextBox()
         Me.Label65 = New System.Windows.Forms.Label()
         Me.cmsEditRelationShip = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.tsmiAddRelation = New System.Windows.Forms.ToolStripMenuItem()
@@ -384,7 +384,7 @@ Partial Class UnitProperties
         '
         'gbExtra
         '
-        Me.gbExtra.Controls.Add(Me.AttributeCombo)
+        Me.gbExtra.Controls.Add(Me.cbSH)
         Me.gbExtra.Controls.Add(Me.Label100)
         Me.gbExtra.Controls.Add(Me.tbSchool)
         Me.gbExtra.Controls.Add(Me.Label94)
@@ -399,9 +399,9 @@ Partial Class UnitProperties
         Me.gbExtra.Controls.Add(Me.tbPlayerView)
         Me.gbExtra.Controls.Add(Me.Label68)
         Me.gbExtra.Controls.Add(Me.gbTeleport)
-        Me.gbExtra.Controls.Add(Me.InfoValueP)
+        Me.gbExtra.Controls.Add(Me.tbDemonAlignment)
         Me.gbExtra.Controls.Add(Me.Label60)
-        Me.gbExtra.Controls.Add(Me.InfoValueO)
+        Me.gbExtra.Controls.Add(Me.tbRighteousAlignment)
         Me.gbExtra.Controls.Add(Me.Label61)
         Me.gbExtra.Location = New System.Drawing.Point(520, 304)
         Me.gbExtra.Name = "gbExtra"
@@ -409,14 +409,14 @@ Partial Class UnitProperties
         Me.gbExtra.TabIndex = 23
         Me.gbExtra.TabStop = False
         '
-        'AttributeCombo
+        'cbSH
         '
-        Me.AttributeCombo.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.AttributeCombo.FormattingEnabled = True
-        Me.AttributeCombo.Location = New System.Drawing.Point(40, 99)
-        Me.AttributeCombo.Name = "cbSH"
-        Me.AttributeCombo.Size = New System.Drawing.Size(68, 20)
-        Me.AttributeCombo.TabIndex = 51
+        Me.cbSH.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cbSH.FormattingEnabled = True
+        Me.cbSH.Location = New System.Drawing.Point(40, 99)
+        Me.cbSH.Name = "cbSH"
+        Me.cbSH.Size = New System.Drawing.Size(68, 20)
+        Me.cbSH.TabIndex = 51
         '
         'Label100
         '
@@ -615,13 +615,13 @@ Partial Class UnitProperties
         Me.Label56.TabIndex = 20
         Me.Label56.Text = "传送坐标"
         '
-        'InfoValueP
+        'tbDemonAlignment
         '
-        Me.InfoValueP.Location = New System.Drawing.Point(95, 12)
-        Me.InfoValueP.Name = "q_p"
-        Me.InfoValueP.Size = New System.Drawing.Size(48, 21)
-        Me.InfoValueP.TabIndex = 35
-        Me.InfoValueP.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbDemonAlignment.Location = New System.Drawing.Point(95, 12)
+        Me.tbDemonAlignment.Name = "q_p"
+        Me.tbDemonAlignment.Size = New System.Drawing.Size(48, 21)
+        Me.tbDemonAlignment.TabIndex = 35
+        Me.tbDemonAlignment.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label60
         '
@@ -632,13 +632,13 @@ Partial Class UnitProperties
         Me.Label60.TabIndex = 34
         Me.Label60.Text = "魔"
         '
-        'InfoValueO
+        'tbRighteousAlignment
         '
-        Me.InfoValueO.Location = New System.Drawing.Point(22, 12)
-        Me.InfoValueO.Name = "q_o"
-        Me.InfoValueO.Size = New System.Drawing.Size(47, 21)
-        Me.InfoValueO.TabIndex = 33
-        Me.InfoValueO.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbRighteousAlignment.Location = New System.Drawing.Point(22, 12)
+        Me.tbRighteousAlignment.Name = "q_o"
+        Me.tbRighteousAlignment.Size = New System.Drawing.Size(47, 21)
+        Me.tbRighteousAlignment.TabIndex = 33
+        Me.tbRighteousAlignment.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label61
         '
@@ -726,13 +726,13 @@ Partial Class UnitProperties
         '
         'gbSetting
         '
-        Me.gbSetting.Controls.Add(Me.InfoChoice3)
-        Me.gbSetting.Controls.Add(Me.InfoChoice2)
-        Me.gbSetting.Controls.Add(Me.InfoChoice1)
+        Me.gbSetting.Controls.Add(Me.cbHobby3)
+        Me.gbSetting.Controls.Add(Me.cbHobby2)
+        Me.gbSetting.Controls.Add(Me.cbHobby1)
         Me.gbSetting.Controls.Add(Me.Label57)
-        Me.gbSetting.Controls.Add(Me.ComboFieldH)
-        Me.gbSetting.Controls.Add(Me.ComboFieldG)
-        Me.gbSetting.Controls.Add(Me.ComboFieldF)
+        Me.gbSetting.Controls.Add(Me.cbOutTrail2)
+        Me.gbSetting.Controls.Add(Me.cbOutTrail1)
+        Me.gbSetting.Controls.Add(Me.cbInTrail)
         Me.gbSetting.Controls.Add(Me.lblDisposition)
         Me.gbSetting.Controls.Add(Me.tbLastNameOld)
         Me.gbSetting.Controls.Add(Me.tbFirstNameOld)
@@ -746,35 +746,35 @@ Partial Class UnitProperties
         Me.gbSetting.TabIndex = 16
         Me.gbSetting.TabStop = False
         '
-        'InfoChoice3
+        'cbHobby3
         '
-        Me.InfoChoice3.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.InfoChoice3.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.InfoChoice3.FormattingEnabled = True
-        Me.InfoChoice3.Location = New System.Drawing.Point(134, 133)
-        Me.InfoChoice3.Name = "q_qv_3"
-        Me.InfoChoice3.Size = New System.Drawing.Size(65, 20)
-        Me.InfoChoice3.TabIndex = 23
+        Me.cbHobby3.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cbHobby3.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.cbHobby3.FormattingEnabled = True
+        Me.cbHobby3.Location = New System.Drawing.Point(134, 133)
+        Me.cbHobby3.Name = "q_qv_3"
+        Me.cbHobby3.Size = New System.Drawing.Size(65, 20)
+        Me.cbHobby3.TabIndex = 23
         '
-        'InfoChoice2
+        'cbHobby2
         '
-        Me.InfoChoice2.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.InfoChoice2.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.InfoChoice2.FormattingEnabled = True
-        Me.InfoChoice2.Location = New System.Drawing.Point(68, 133)
-        Me.InfoChoice2.Name = "q_qv_2"
-        Me.InfoChoice2.Size = New System.Drawing.Size(65, 20)
-        Me.InfoChoice2.TabIndex = 22
+        Me.cbHobby2.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cbHobby2.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.cbHobby2.FormattingEnabled = True
+        Me.cbHobby2.Location = New System.Drawing.Point(68, 133)
+        Me.cbHobby2.Name = "q_qv_2"
+        Me.cbHobby2.Size = New System.Drawing.Size(65, 20)
+        Me.cbHobby2.TabIndex = 22
         '
-        'InfoChoice1
+        'cbHobby1
         '
-        Me.InfoChoice1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.InfoChoice1.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.InfoChoice1.FormattingEnabled = True
-        Me.InfoChoice1.Location = New System.Drawing.Point(2, 133)
-        Me.InfoChoice1.Name = "q_qv_1"
-        Me.InfoChoice1.Size = New System.Drawing.Size(65, 20)
-        Me.InfoChoice1.TabIndex = 21
+        Me.cbHobby1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cbHobby1.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.cbHobby1.FormattingEnabled = True
+        Me.cbHobby1.Location = New System.Drawing.Point(2, 133)
+        Me.cbHobby1.Name = "q_qv_1"
+        Me.cbHobby1.Size = New System.Drawing.Size(65, 20)
+        Me.cbHobby1.TabIndex = 21
         '
         'Label57
         '
@@ -785,35 +785,35 @@ Partial Class UnitProperties
         Me.Label57.TabIndex = 20
         Me.Label57.Text = "爱  好"
         '
-        'ComboFieldH
+        'cbOutTrail2
         '
-        Me.ComboFieldH.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.ComboFieldH.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.ComboFieldH.FormattingEnabled = True
-        Me.ComboFieldH.Location = New System.Drawing.Point(134, 81)
-        Me.ComboFieldH.Name = "q_h"
-        Me.ComboFieldH.Size = New System.Drawing.Size(65, 20)
-        Me.ComboFieldH.TabIndex = 19
+        Me.cbOutTrail2.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cbOutTrail2.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.cbOutTrail2.FormattingEnabled = True
+        Me.cbOutTrail2.Location = New System.Drawing.Point(134, 81)
+        Me.cbOutTrail2.Name = "q_h"
+        Me.cbOutTrail2.Size = New System.Drawing.Size(65, 20)
+        Me.cbOutTrail2.TabIndex = 19
         '
-        'ComboFieldG
+        'cbOutTrail1
         '
-        Me.ComboFieldG.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.ComboFieldG.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.ComboFieldG.FormattingEnabled = True
-        Me.ComboFieldG.Location = New System.Drawing.Point(68, 81)
-        Me.ComboFieldG.Name = "q_g"
-        Me.ComboFieldG.Size = New System.Drawing.Size(65, 20)
-        Me.ComboFieldG.TabIndex = 18
+        Me.cbOutTrail1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cbOutTrail1.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.cbOutTrail1.FormattingEnabled = True
+        Me.cbOutTrail1.Location = New System.Drawing.Point(68, 81)
+        Me.cbOutTrail1.Name = "q_g"
+        Me.cbOutTrail1.Size = New System.Drawing.Size(65, 20)
+        Me.cbOutTrail1.TabIndex = 18
         '
-        'ComboFieldF
+        'cbInTrail
         '
-        Me.ComboFieldF.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.ComboFieldF.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.ComboFieldF.FormattingEnabled = True
-        Me.ComboFieldF.Location = New System.Drawing.Point(2, 81)
-        Me.ComboFieldF.Name = "q_f"
-        Me.ComboFieldF.Size = New System.Drawing.Size(65, 20)
-        Me.ComboFieldF.TabIndex = 17
+        Me.cbInTrail.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cbInTrail.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.cbInTrail.FormattingEnabled = True
+        Me.cbInTrail.Location = New System.Drawing.Point(2, 81)
+        Me.cbInTrail.Name = "q_f"
+        Me.cbInTrail.Size = New System.Drawing.Size(65, 20)
+        Me.cbInTrail.TabIndex = 17
         '
         'lblDisposition
         '
@@ -888,100 +888,100 @@ Partial Class UnitProperties
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.gbBase.Controls.Add(Me.Label101)
-        Me.gbBase.Controls.Add(Me.AmountBox)
-        Me.gbBase.Controls.Add(Me.InfoValueA)
+        Me.gbBase.Controls.Add(Me.tbDaoPoint)
+        Me.gbBase.Controls.Add(Me.tbReputation)
         Me.gbBase.Controls.Add(Me.Label58)
-        Me.gbBase.Controls.Add(Me.InfoValueI)
+        Me.gbBase.Controls.Add(Me.tbCharm)
         Me.gbBase.Controls.Add(Me.Label59)
         Me.gbBase.Controls.Add(Me.tbTotalAge)
         Me.gbBase.Controls.Add(Me.tbAge)
         Me.gbBase.Controls.Add(Me.Label55)
-        Me.gbBase.Controls.Add(Me.InfoValueWw)
+        Me.gbBase.Controls.Add(Me.tbMineralMaterial)
         Me.gbBase.Controls.Add(Me.Label49)
-        Me.gbBase.Controls.Add(Me.InfoValueWq)
+        Me.gbBase.Controls.Add(Me.tbHerbMaterial)
         Me.gbBase.Controls.Add(Me.Label50)
-        Me.gbBase.Controls.Add(Me.InfoValueQz)
+        Me.gbBase.Controls.Add(Me.tbTalismanCrafting)
         Me.gbBase.Controls.Add(Me.Label51)
-        Me.gbBase.Controls.Add(Me.InfoValueQl)
+        Me.gbBase.Controls.Add(Me.tbFengShui)
         Me.gbBase.Controls.Add(Me.Label52)
-        Me.gbBase.Controls.Add(Me.InfoValueQk)
+        Me.gbBase.Controls.Add(Me.tbForging)
         Me.gbBase.Controls.Add(Me.Label53)
-        Me.gbBase.Controls.Add(Me.InfoValueQj)
+        Me.gbBase.Controls.Add(Me.tbAlchemy)
         Me.gbBase.Controls.Add(Me.Label54)
-        Me.gbBase.Controls.Add(Me.InfoValueQp)
+        Me.gbBase.Controls.Add(Me.tbWoodRoot)
         Me.gbBase.Controls.Add(Me.Label43)
-        Me.gbBase.Controls.Add(Me.InfoValueQo)
+        Me.gbBase.Controls.Add(Me.tbEarthRoot)
         Me.gbBase.Controls.Add(Me.Label44)
-        Me.gbBase.Controls.Add(Me.InfoValueQi)
+        Me.gbBase.Controls.Add(Me.tbWindRoot)
         Me.gbBase.Controls.Add(Me.Label45)
-        Me.gbBase.Controls.Add(Me.InfoValueQu)
+        Me.gbBase.Controls.Add(Me.tbThunderRoot)
         Me.gbBase.Controls.Add(Me.Label46)
-        Me.gbBase.Controls.Add(Me.InfoValueQy)
+        Me.gbBase.Controls.Add(Me.tbWaterRoot)
         Me.gbBase.Controls.Add(Me.Label47)
-        Me.gbBase.Controls.Add(Me.InfoValueQt)
+        Me.gbBase.Controls.Add(Me.tbFireRoot)
         Me.gbBase.Controls.Add(Me.Label48)
-        Me.gbBase.Controls.Add(Me.InfoValueQh)
+        Me.gbBase.Controls.Add(Me.tbFingerTech)
         Me.gbBase.Controls.Add(Me.Label41)
-        Me.gbBase.Controls.Add(Me.InfoValueQg)
+        Me.gbBase.Controls.Add(Me.tbPalmTech)
         Me.gbBase.Controls.Add(Me.Label42)
-        Me.gbBase.Controls.Add(Me.InfoValueQf)
+        Me.gbBase.Controls.Add(Me.tbFistTech)
         Me.gbBase.Controls.Add(Me.Label39)
-        Me.gbBase.Controls.Add(Me.InfoValueQa)
+        Me.gbBase.Controls.Add(Me.tbSwordTech)
         Me.gbBase.Controls.Add(Me.Label40)
-        Me.gbBase.Controls.Add(Me.InfoValueQs)
+        Me.gbBase.Controls.Add(Me.tbSpearTech)
         Me.gbBase.Controls.Add(Me.Label38)
-        Me.gbBase.Controls.Add(Me.InfoValueQd)
+        Me.gbBase.Controls.Add(Me.tbBladeTech)
         Me.gbBase.Controls.Add(Me.Label37)
-        Me.gbBase.Controls.Add(Me.TextFieldQq)
+        Me.gbBase.Controls.Add(Me.tbCritDamageResistance)
         Me.gbBase.Controls.Add(Me.Label35)
-        Me.gbBase.Controls.Add(Me.TextFieldEight)
+        Me.gbBase.Controls.Add(Me.tbCritDamage)
         Me.gbBase.Controls.Add(Me.Label36)
-        Me.gbBase.Controls.Add(Me.TextFieldQw)
+        Me.gbBase.Controls.Add(Me.tbMoveSpeed)
         Me.gbBase.Controls.Add(Me.Label33)
-        Me.gbBase.Controls.Add(Me.TextFieldNine)
+        Me.gbBase.Controls.Add(Me.tbCritResistance)
         Me.gbBase.Controls.Add(Me.Label34)
-        Me.gbBase.Controls.Add(Me.InfoValue7)
+        Me.gbBase.Controls.Add(Me.tbCritChance)
         Me.gbBase.Controls.Add(Me.Label31)
-        Me.gbBase.Controls.Add(Me.InfoValueQr)
+        Me.gbBase.Controls.Add(Me.tbRootResistance)
         Me.gbBase.Controls.Add(Me.Label32)
-        Me.gbBase.Controls.Add(Me.InfoValueQe)
+        Me.gbBase.Controls.Add(Me.tbTechniqueResistance)
         Me.gbBase.Controls.Add(Me.Label29)
-        Me.gbBase.Controls.Add(Me.InfoValue3)
+        Me.gbBase.Controls.Add(Me.tbFootPower)
         Me.gbBase.Controls.Add(Me.Label30)
-        Me.gbBase.Controls.Add(Me.InfoValue2)
+        Me.gbBase.Controls.Add(Me.tbDefense)
         Me.gbBase.Controls.Add(Me.Label28)
-        Me.gbBase.Controls.Add(Me.InfoValue1)
+        Me.gbBase.Controls.Add(Me.tbAttack)
         Me.gbBase.Controls.Add(Me.Label27)
-        Me.gbBase.Controls.Add(Me.TextFieldK)
+        Me.gbBase.Controls.Add(Me.tbComprehension)
         Me.gbBase.Controls.Add(Me.Label26)
-        Me.gbBase.Controls.Add(Me.TextFieldFour)
+        Me.gbBase.Controls.Add(Me.tbLuck)
         Me.gbBase.Controls.Add(Me.Label25)
-        Me.gbBase.Controls.Add(Me.TextFieldM)
-        Me.gbBase.Controls.Add(Me.TextFieldN)
+        Me.gbBase.Controls.Add(Me.tbMindMax)
+        Me.gbBase.Controls.Add(Me.tbMind)
         Me.gbBase.Controls.Add(Me.Label23)
         Me.gbBase.Controls.Add(Me.Label24)
-        Me.gbBase.Controls.Add(Me.TextFieldB)
-        Me.gbBase.Controls.Add(Me.TextFieldV)
+        Me.gbBase.Controls.Add(Me.tbSpiritMax)
+        Me.gbBase.Controls.Add(Me.tbSpirit)
         Me.gbBase.Controls.Add(Me.Label21)
         Me.gbBase.Controls.Add(Me.Label22)
-        Me.gbBase.Controls.Add(Me.TextFieldC)
-        Me.gbBase.Controls.Add(Me.TextFieldX)
+        Me.gbBase.Controls.Add(Me.tbStaminaMax)
+        Me.gbBase.Controls.Add(Me.tbStamina)
         Me.gbBase.Controls.Add(Me.Label19)
         Me.gbBase.Controls.Add(Me.Label20)
-        Me.gbBase.Controls.Add(Me.TextFieldSix)
-        Me.gbBase.Controls.Add(Me.TextFieldFive)
+        Me.gbBase.Controls.Add(Me.tbEnergyMax)
+        Me.gbBase.Controls.Add(Me.tbEnergy)
         Me.gbBase.Controls.Add(Me.Label17)
         Me.gbBase.Controls.Add(Me.Label18)
-        Me.gbBase.Controls.Add(Me.TextFieldZ)
-        Me.gbBase.Controls.Add(Me.TextFieldL)
+        Me.gbBase.Controls.Add(Me.tbHealthMax)
+        Me.gbBase.Controls.Add(Me.tbHealth)
         Me.gbBase.Controls.Add(Me.Label15)
         Me.gbBase.Controls.Add(Me.Label16)
-        Me.gbBase.Controls.Add(Me.TextFieldQc)
-        Me.gbBase.Controls.Add(Me.TextFieldQx)
+        Me.gbBase.Controls.Add(Me.tbMoodMax)
+        Me.gbBase.Controls.Add(Me.tbMood)
         Me.gbBase.Controls.Add(Me.Label13)
         Me.gbBase.Controls.Add(Me.Label14)
-        Me.gbBase.Controls.Add(Me.TextFieldU)
-        Me.gbBase.Controls.Add(Me.TextFieldY)
+        Me.gbBase.Controls.Add(Me.tbTotalAgeMonths)
+        Me.gbBase.Controls.Add(Me.tbAgeMonths)
         Me.gbBase.Controls.Add(Me.Label3)
         Me.gbBase.Controls.Add(Me.Label4)
         Me.gbBase.Location = New System.Drawing.Point(6, 168)
@@ -1000,22 +1000,22 @@ Partial Class UnitProperties
         Me.Label101.TabIndex = 52
         Me.Label101.Text = "道点"
         '
-        'AmountBox
+        'tbDaoPoint
         '
-        Me.AmountBox.BackColor = System.Drawing.Color.Bisque
-        Me.AmountBox.Location = New System.Drawing.Point(393, 176)
-        Me.AmountBox.Name = "q_j"
-        Me.AmountBox.Size = New System.Drawing.Size(52, 21)
-        Me.AmountBox.TabIndex = 53
-        Me.AmountBox.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbDaoPoint.BackColor = System.Drawing.Color.Bisque
+        Me.tbDaoPoint.Location = New System.Drawing.Point(393, 176)
+        Me.tbDaoPoint.Name = "q_j"
+        Me.tbDaoPoint.Size = New System.Drawing.Size(52, 21)
+        Me.tbDaoPoint.TabIndex = 53
+        Me.tbDaoPoint.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
-        'InfoValueA
+        'tbReputation
         '
-        Me.InfoValueA.Location = New System.Drawing.Point(125, 257)
-        Me.InfoValueA.Name = "q_a"
-        Me.InfoValueA.Size = New System.Drawing.Size(52, 21)
-        Me.InfoValueA.TabIndex = 94
-        Me.InfoValueA.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbReputation.Location = New System.Drawing.Point(125, 257)
+        Me.tbReputation.Name = "q_a"
+        Me.tbReputation.Size = New System.Drawing.Size(52, 21)
+        Me.tbReputation.TabIndex = 94
+        Me.tbReputation.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label58
         '
@@ -1026,13 +1026,13 @@ Partial Class UnitProperties
         Me.Label58.TabIndex = 93
         Me.Label58.Text = "声望"
         '
-        'InfoValueI
+        'tbCharm
         '
-        Me.InfoValueI.Location = New System.Drawing.Point(125, 230)
-        Me.InfoValueI.Name = "q_i"
-        Me.InfoValueI.Size = New System.Drawing.Size(52, 21)
-        Me.InfoValueI.TabIndex = 92
-        Me.InfoValueI.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbCharm.Location = New System.Drawing.Point(125, 230)
+        Me.tbCharm.Name = "q_i"
+        Me.tbCharm.Size = New System.Drawing.Size(52, 21)
+        Me.tbCharm.TabIndex = 92
+        Me.tbCharm.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label59
         '
@@ -1072,13 +1072,13 @@ Partial Class UnitProperties
         Me.Label55.TabIndex = 90
         Me.Label55.Text = "/"
         '
-        'InfoValueWw
+        'tbMineralMaterial
         '
-        Me.InfoValueWw.Location = New System.Drawing.Point(450, 257)
-        Me.InfoValueWw.Name = "q_ww"
-        Me.InfoValueWw.Size = New System.Drawing.Size(52, 21)
-        Me.InfoValueWw.TabIndex = 87
-        Me.InfoValueWw.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbMineralMaterial.Location = New System.Drawing.Point(450, 257)
+        Me.tbMineralMaterial.Name = "q_ww"
+        Me.tbMineralMaterial.Size = New System.Drawing.Size(52, 21)
+        Me.tbMineralMaterial.TabIndex = 87
+        Me.tbMineralMaterial.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label49
         '
@@ -1089,13 +1089,13 @@ Partial Class UnitProperties
         Me.Label49.TabIndex = 86
         Me.Label49.Text = "矿材"
         '
-        'InfoValueWq
+        'tbHerbMaterial
         '
-        Me.InfoValueWq.Location = New System.Drawing.Point(450, 230)
-        Me.InfoValueWq.Name = "q_wq"
-        Me.InfoValueWq.Size = New System.Drawing.Size(52, 21)
-        Me.InfoValueWq.TabIndex = 85
-        Me.InfoValueWq.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbHerbMaterial.Location = New System.Drawing.Point(450, 230)
+        Me.tbHerbMaterial.Name = "q_wq"
+        Me.tbHerbMaterial.Size = New System.Drawing.Size(52, 21)
+        Me.tbHerbMaterial.TabIndex = 85
+        Me.tbHerbMaterial.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label50
         '
@@ -1106,13 +1106,13 @@ Partial Class UnitProperties
         Me.Label50.TabIndex = 84
         Me.Label50.Text = "药材"
         '
-        'InfoValueQz
+        'tbTalismanCrafting
         '
-        Me.InfoValueQz.Location = New System.Drawing.Point(450, 203)
-        Me.InfoValueQz.Name = "q_qz"
-        Me.InfoValueQz.Size = New System.Drawing.Size(52, 21)
-        Me.InfoValueQz.TabIndex = 83
-        Me.InfoValueQz.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbTalismanCrafting.Location = New System.Drawing.Point(450, 203)
+        Me.tbTalismanCrafting.Name = "q_qz"
+        Me.tbTalismanCrafting.Size = New System.Drawing.Size(52, 21)
+        Me.tbTalismanCrafting.TabIndex = 83
+        Me.tbTalismanCrafting.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label51
         '
@@ -1123,13 +1123,13 @@ Partial Class UnitProperties
         Me.Label51.TabIndex = 82
         Me.Label51.Text = "画符"
         '
-        'InfoValueQl
+        'tbFengShui
         '
-        Me.InfoValueQl.Location = New System.Drawing.Point(335, 257)
-        Me.InfoValueQl.Name = "q_ql"
-        Me.InfoValueQl.Size = New System.Drawing.Size(52, 21)
-        Me.InfoValueQl.TabIndex = 81
-        Me.InfoValueQl.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbFengShui.Location = New System.Drawing.Point(335, 257)
+        Me.tbFengShui.Name = "q_ql"
+        Me.tbFengShui.Size = New System.Drawing.Size(52, 21)
+        Me.tbFengShui.TabIndex = 81
+        Me.tbFengShui.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label52
         '
@@ -1140,13 +1140,13 @@ Partial Class UnitProperties
         Me.Label52.TabIndex = 80
         Me.Label52.Text = "风水"
         '
-        'InfoValueQk
+        'tbForging
         '
-        Me.InfoValueQk.Location = New System.Drawing.Point(335, 230)
-        Me.InfoValueQk.Name = "q_qk"
-        Me.InfoValueQk.Size = New System.Drawing.Size(52, 21)
-        Me.InfoValueQk.TabIndex = 79
-        Me.InfoValueQk.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbForging.Location = New System.Drawing.Point(335, 230)
+        Me.tbForging.Name = "q_qk"
+        Me.tbForging.Size = New System.Drawing.Size(52, 21)
+        Me.tbForging.TabIndex = 79
+        Me.tbForging.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label53
         '
@@ -1157,13 +1157,13 @@ Partial Class UnitProperties
         Me.Label53.TabIndex = 78
         Me.Label53.Text = "炼器"
         '
-        'InfoValueQj
+        'tbAlchemy
         '
-        Me.InfoValueQj.Location = New System.Drawing.Point(335, 203)
-        Me.InfoValueQj.Name = "q_qj"
-        Me.InfoValueQj.Size = New System.Drawing.Size(52, 21)
-        Me.InfoValueQj.TabIndex = 77
-        Me.InfoValueQj.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbAlchemy.Location = New System.Drawing.Point(335, 203)
+        Me.tbAlchemy.Name = "q_qj"
+        Me.tbAlchemy.Size = New System.Drawing.Size(52, 21)
+        Me.tbAlchemy.TabIndex = 77
+        Me.tbAlchemy.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label54
         '
@@ -1174,13 +1174,13 @@ Partial Class UnitProperties
         Me.Label54.TabIndex = 76
         Me.Label54.Text = "炼丹"
         '
-        'InfoValueQp
+        'tbWoodRoot
         '
-        Me.InfoValueQp.Location = New System.Drawing.Point(450, 149)
-        Me.InfoValueQp.Name = "q_qp"
-        Me.InfoValueQp.Size = New System.Drawing.Size(52, 21)
-        Me.InfoValueQp.TabIndex = 75
-        Me.InfoValueQp.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbWoodRoot.Location = New System.Drawing.Point(450, 149)
+        Me.tbWoodRoot.Name = "q_qp"
+        Me.tbWoodRoot.Size = New System.Drawing.Size(52, 21)
+        Me.tbWoodRoot.TabIndex = 75
+        Me.tbWoodRoot.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label43
         '
@@ -1191,13 +1191,13 @@ Partial Class UnitProperties
         Me.Label43.TabIndex = 74
         Me.Label43.Text = "木灵根"
         '
-        'InfoValueQo
+        'tbEarthRoot
         '
-        Me.InfoValueQo.Location = New System.Drawing.Point(450, 122)
-        Me.InfoValueQo.Name = "q_qo"
-        Me.InfoValueQo.Size = New System.Drawing.Size(52, 21)
-        Me.InfoValueQo.TabIndex = 73
-        Me.InfoValueQo.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbEarthRoot.Location = New System.Drawing.Point(450, 122)
+        Me.tbEarthRoot.Name = "q_qo"
+        Me.tbEarthRoot.Size = New System.Drawing.Size(52, 21)
+        Me.tbEarthRoot.TabIndex = 73
+        Me.tbEarthRoot.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label44
         '
@@ -1208,13 +1208,13 @@ Partial Class UnitProperties
         Me.Label44.TabIndex = 72
         Me.Label44.Text = "土灵根"
         '
-        'InfoValueQi
+        'tbWindRoot
         '
-        Me.InfoValueQi.Location = New System.Drawing.Point(450, 95)
-        Me.InfoValueQi.Name = "q_qi"
-        Me.InfoValueQi.Size = New System.Drawing.Size(52, 21)
-        Me.InfoValueQi.TabIndex = 71
-        Me.InfoValueQi.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbWindRoot.Location = New System.Drawing.Point(450, 95)
+        Me.tbWindRoot.Name = "q_qi"
+        Me.tbWindRoot.Size = New System.Drawing.Size(52, 21)
+        Me.tbWindRoot.TabIndex = 71
+        Me.tbWindRoot.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label45
         '
@@ -1225,13 +1225,13 @@ Partial Class UnitProperties
         Me.Label45.TabIndex = 70
         Me.Label45.Text = "风灵根"
         '
-        'InfoValueQu
+        'tbThunderRoot
         '
-        Me.InfoValueQu.Location = New System.Drawing.Point(450, 68)
-        Me.InfoValueQu.Name = "q_qu"
-        Me.InfoValueQu.Size = New System.Drawing.Size(52, 21)
-        Me.InfoValueQu.TabIndex = 69
-        Me.InfoValueQu.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbThunderRoot.Location = New System.Drawing.Point(450, 68)
+        Me.tbThunderRoot.Name = "q_qu"
+        Me.tbThunderRoot.Size = New System.Drawing.Size(52, 21)
+        Me.tbThunderRoot.TabIndex = 69
+        Me.tbThunderRoot.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label46
         '
@@ -1242,13 +1242,13 @@ Partial Class UnitProperties
         Me.Label46.TabIndex = 68
         Me.Label46.Text = "雷灵根"
         '
-        'InfoValueQy
+        'tbWaterRoot
         '
-        Me.InfoValueQy.Location = New System.Drawing.Point(450, 40)
-        Me.InfoValueQy.Name = "q_qy"
-        Me.InfoValueQy.Size = New System.Drawing.Size(52, 21)
-        Me.InfoValueQy.TabIndex = 67
-        Me.InfoValueQy.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbWaterRoot.Location = New System.Drawing.Point(450, 40)
+        Me.tbWaterRoot.Name = "q_qy"
+        Me.tbWaterRoot.Size = New System.Drawing.Size(52, 21)
+        Me.tbWaterRoot.TabIndex = 67
+        Me.tbWaterRoot.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label47
         '
@@ -1259,13 +1259,13 @@ Partial Class UnitProperties
         Me.Label47.TabIndex = 66
         Me.Label47.Text = "水灵根"
         '
-        'InfoValueQt
+        'tbFireRoot
         '
-        Me.InfoValueQt.Location = New System.Drawing.Point(450, 13)
-        Me.InfoValueQt.Name = "q_qt"
-        Me.InfoValueQt.Size = New System.Drawing.Size(52, 21)
-        Me.InfoValueQt.TabIndex = 65
-        Me.InfoValueQt.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbFireRoot.Location = New System.Drawing.Point(450, 13)
+        Me.tbFireRoot.Name = "q_qt"
+        Me.tbFireRoot.Size = New System.Drawing.Size(52, 21)
+        Me.tbFireRoot.TabIndex = 65
+        Me.tbFireRoot.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label48
         '
@@ -1276,13 +1276,13 @@ Partial Class UnitProperties
         Me.Label48.TabIndex = 64
         Me.Label48.Text = "火灵根"
         '
-        'InfoValueQh
+        'tbFingerTech
         '
-        Me.InfoValueQh.Location = New System.Drawing.Point(335, 149)
-        Me.InfoValueQh.Name = "q_qh"
-        Me.InfoValueQh.Size = New System.Drawing.Size(52, 21)
-        Me.InfoValueQh.TabIndex = 63
-        Me.InfoValueQh.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbFingerTech.Location = New System.Drawing.Point(335, 149)
+        Me.tbFingerTech.Name = "q_qh"
+        Me.tbFingerTech.Size = New System.Drawing.Size(52, 21)
+        Me.tbFingerTech.TabIndex = 63
+        Me.tbFingerTech.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label41
         '
@@ -1293,13 +1293,13 @@ Partial Class UnitProperties
         Me.Label41.TabIndex = 62
         Me.Label41.Text = "指法"
         '
-        'InfoValueQg
+        'tbPalmTech
         '
-        Me.InfoValueQg.Location = New System.Drawing.Point(335, 122)
-        Me.InfoValueQg.Name = "q_qg"
-        Me.InfoValueQg.Size = New System.Drawing.Size(52, 21)
-        Me.InfoValueQg.TabIndex = 61
-        Me.InfoValueQg.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbPalmTech.Location = New System.Drawing.Point(335, 122)
+        Me.tbPalmTech.Name = "q_qg"
+        Me.tbPalmTech.Size = New System.Drawing.Size(52, 21)
+        Me.tbPalmTech.TabIndex = 61
+        Me.tbPalmTech.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label42
         '
@@ -1310,13 +1310,13 @@ Partial Class UnitProperties
         Me.Label42.TabIndex = 60
         Me.Label42.Text = "掌法"
         '
-        'InfoValueQf
+        'tbFistTech
         '
-        Me.InfoValueQf.Location = New System.Drawing.Point(335, 95)
-        Me.InfoValueQf.Name = "q_qf"
-        Me.InfoValueQf.Size = New System.Drawing.Size(52, 21)
-        Me.InfoValueQf.TabIndex = 59
-        Me.InfoValueQf.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbFistTech.Location = New System.Drawing.Point(335, 95)
+        Me.tbFistTech.Name = "q_qf"
+        Me.tbFistTech.Size = New System.Drawing.Size(52, 21)
+        Me.tbFistTech.TabIndex = 59
+        Me.tbFistTech.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label39
         '
@@ -1327,13 +1327,13 @@ Partial Class UnitProperties
         Me.Label39.TabIndex = 58
         Me.Label39.Text = "拳法"
         '
-        'InfoValueQa
+        'tbSwordTech
         '
-        Me.InfoValueQa.Location = New System.Drawing.Point(335, 68)
-        Me.InfoValueQa.Name = "q_qa"
-        Me.InfoValueQa.Size = New System.Drawing.Size(52, 21)
-        Me.InfoValueQa.TabIndex = 57
-        Me.InfoValueQa.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbSwordTech.Location = New System.Drawing.Point(335, 68)
+        Me.tbSwordTech.Name = "q_qa"
+        Me.tbSwordTech.Size = New System.Drawing.Size(52, 21)
+        Me.tbSwordTech.TabIndex = 57
+        Me.tbSwordTech.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label40
         '
@@ -1344,13 +1344,13 @@ Partial Class UnitProperties
         Me.Label40.TabIndex = 56
         Me.Label40.Text = "剑法"
         '
-        'InfoValueQs
+        'tbSpearTech
         '
-        Me.InfoValueQs.Location = New System.Drawing.Point(335, 40)
-        Me.InfoValueQs.Name = "q_qs"
-        Me.InfoValueQs.Size = New System.Drawing.Size(52, 21)
-        Me.InfoValueQs.TabIndex = 55
-        Me.InfoValueQs.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbSpearTech.Location = New System.Drawing.Point(335, 40)
+        Me.tbSpearTech.Name = "q_qs"
+        Me.tbSpearTech.Size = New System.Drawing.Size(52, 21)
+        Me.tbSpearTech.TabIndex = 55
+        Me.tbSpearTech.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label38
         '
@@ -1361,13 +1361,13 @@ Partial Class UnitProperties
         Me.Label38.TabIndex = 54
         Me.Label38.Text = "枪法"
         '
-        'InfoValueQd
+        'tbBladeTech
         '
-        Me.InfoValueQd.Location = New System.Drawing.Point(335, 13)
-        Me.InfoValueQd.Name = "q_qd"
-        Me.InfoValueQd.Size = New System.Drawing.Size(52, 21)
-        Me.InfoValueQd.TabIndex = 53
-        Me.InfoValueQd.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbBladeTech.Location = New System.Drawing.Point(335, 13)
+        Me.tbBladeTech.Name = "q_qd"
+        Me.tbBladeTech.Size = New System.Drawing.Size(52, 21)
+        Me.tbBladeTech.TabIndex = 53
+        Me.tbBladeTech.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label37
         '
@@ -1378,13 +1378,13 @@ Partial Class UnitProperties
         Me.Label37.TabIndex = 52
         Me.Label37.Text = "刀法"
         '
-        'TextFieldQq
+        'tbCritDamageResistance
         '
-        Me.TextFieldQq.Location = New System.Drawing.Point(238, 257)
-        Me.TextFieldQq.Name = "q_qq"
-        Me.TextFieldQq.Size = New System.Drawing.Size(52, 21)
-        Me.TextFieldQq.TabIndex = 51
-        Me.TextFieldQq.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbCritDamageResistance.Location = New System.Drawing.Point(238, 257)
+        Me.tbCritDamageResistance.Name = "q_qq"
+        Me.tbCritDamageResistance.Size = New System.Drawing.Size(52, 21)
+        Me.tbCritDamageResistance.TabIndex = 51
+        Me.tbCritDamageResistance.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label35
         '
@@ -1395,13 +1395,13 @@ Partial Class UnitProperties
         Me.Label35.TabIndex = 50
         Me.Label35.Text = "抗暴倍数"
         '
-        'TextFieldEight
+        'tbCritDamage
         '
-        Me.TextFieldEight.Location = New System.Drawing.Point(238, 230)
-        Me.TextFieldEight.Name = "q_8"
-        Me.TextFieldEight.Size = New System.Drawing.Size(52, 21)
-        Me.TextFieldEight.TabIndex = 49
-        Me.TextFieldEight.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbCritDamage.Location = New System.Drawing.Point(238, 230)
+        Me.tbCritDamage.Name = "q_8"
+        Me.tbCritDamage.Size = New System.Drawing.Size(52, 21)
+        Me.tbCritDamage.TabIndex = 49
+        Me.tbCritDamage.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label36
         '
@@ -1412,13 +1412,13 @@ Partial Class UnitProperties
         Me.Label36.TabIndex = 48
         Me.Label36.Text = "暴击倍数"
         '
-        'TextFieldQw
+        'tbMoveSpeed
         '
-        Me.TextFieldQw.Location = New System.Drawing.Point(238, 203)
-        Me.TextFieldQw.Name = "q_qw"
-        Me.TextFieldQw.Size = New System.Drawing.Size(52, 21)
-        Me.TextFieldQw.TabIndex = 47
-        Me.TextFieldQw.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbMoveSpeed.Location = New System.Drawing.Point(238, 203)
+        Me.tbMoveSpeed.Name = "q_qw"
+        Me.tbMoveSpeed.Size = New System.Drawing.Size(52, 21)
+        Me.tbMoveSpeed.TabIndex = 47
+        Me.tbMoveSpeed.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label33
         '
@@ -1429,13 +1429,13 @@ Partial Class UnitProperties
         Me.Label33.TabIndex = 46
         Me.Label33.Text = "移速"
         '
-        'TextFieldNine
+        'tbCritResistance
         '
-        Me.TextFieldNine.Location = New System.Drawing.Point(238, 176)
-        Me.TextFieldNine.Name = "q_9"
-        Me.TextFieldNine.Size = New System.Drawing.Size(52, 21)
-        Me.TextFieldNine.TabIndex = 45
-        Me.TextFieldNine.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbCritResistance.Location = New System.Drawing.Point(238, 176)
+        Me.tbCritResistance.Name = "q_9"
+        Me.tbCritResistance.Size = New System.Drawing.Size(52, 21)
+        Me.tbCritResistance.TabIndex = 45
+        Me.tbCritResistance.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label34
         '
@@ -1446,13 +1446,13 @@ Partial Class UnitProperties
         Me.Label34.TabIndex = 44
         Me.Label34.Text = "护心"
         '
-        'InfoValue7
+        'tbCritChance
         '
-        Me.InfoValue7.Location = New System.Drawing.Point(238, 148)
-        Me.InfoValue7.Name = "q_7"
-        Me.InfoValue7.Size = New System.Drawing.Size(52, 21)
-        Me.InfoValue7.TabIndex = 43
-        Me.InfoValue7.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbCritChance.Location = New System.Drawing.Point(238, 148)
+        Me.tbCritChance.Name = "q_7"
+        Me.tbCritChance.Size = New System.Drawing.Size(52, 21)
+        Me.tbCritChance.TabIndex = 43
+        Me.tbCritChance.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label31
         '
@@ -1463,13 +1463,13 @@ Partial Class UnitProperties
         Me.Label31.TabIndex = 42
         Me.Label31.Text = "会心"
         '
-        'InfoValueQr
+        'tbRootResistance
         '
-        Me.InfoValueQr.Location = New System.Drawing.Point(238, 121)
-        Me.InfoValueQr.Name = "q_qr"
-        Me.InfoValueQr.Size = New System.Drawing.Size(52, 21)
-        Me.InfoValueQr.TabIndex = 41
-        Me.InfoValueQr.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbRootResistance.Location = New System.Drawing.Point(238, 121)
+        Me.tbRootResistance.Name = "q_qr"
+        Me.tbRootResistance.Size = New System.Drawing.Size(52, 21)
+        Me.tbRootResistance.TabIndex = 41
+        Me.tbRootResistance.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label32
         '
@@ -1480,13 +1480,13 @@ Partial Class UnitProperties
         Me.Label32.TabIndex = 40
         Me.Label32.Text = "灵根抗性"
         '
-        'InfoValueQe
+        'tbTechniqueResistance
         '
-        Me.InfoValueQe.Location = New System.Drawing.Point(238, 94)
-        Me.InfoValueQe.Name = "q_qe"
-        Me.InfoValueQe.Size = New System.Drawing.Size(52, 21)
-        Me.InfoValueQe.TabIndex = 39
-        Me.InfoValueQe.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbTechniqueResistance.Location = New System.Drawing.Point(238, 94)
+        Me.tbTechniqueResistance.Name = "q_qe"
+        Me.tbTechniqueResistance.Size = New System.Drawing.Size(52, 21)
+        Me.tbTechniqueResistance.TabIndex = 39
+        Me.tbTechniqueResistance.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label29
         '
@@ -1497,13 +1497,13 @@ Partial Class UnitProperties
         Me.Label29.TabIndex = 38
         Me.Label29.Text = "功法抗性"
         '
-        'InfoValue3
+        'tbFootPower
         '
-        Me.InfoValue3.Location = New System.Drawing.Point(238, 67)
-        Me.InfoValue3.Name = "q_3"
-        Me.InfoValue3.Size = New System.Drawing.Size(52, 21)
-        Me.InfoValue3.TabIndex = 37
-        Me.InfoValue3.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbFootPower.Location = New System.Drawing.Point(238, 67)
+        Me.tbFootPower.Name = "q_3"
+        Me.tbFootPower.Size = New System.Drawing.Size(52, 21)
+        Me.tbFootPower.TabIndex = 37
+        Me.tbFootPower.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label30
         '
@@ -1514,13 +1514,13 @@ Partial Class UnitProperties
         Me.Label30.TabIndex = 36
         Me.Label30.Text = "脚力"
         '
-        'InfoValue2
+        'tbDefense
         '
-        Me.InfoValue2.Location = New System.Drawing.Point(238, 40)
-        Me.InfoValue2.Name = "q_2"
-        Me.InfoValue2.Size = New System.Drawing.Size(52, 21)
-        Me.InfoValue2.TabIndex = 35
-        Me.InfoValue2.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbDefense.Location = New System.Drawing.Point(238, 40)
+        Me.tbDefense.Name = "q_2"
+        Me.tbDefense.Size = New System.Drawing.Size(52, 21)
+        Me.tbDefense.TabIndex = 35
+        Me.tbDefense.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label28
         '
@@ -1531,13 +1531,13 @@ Partial Class UnitProperties
         Me.Label28.TabIndex = 34
         Me.Label28.Text = "防御"
         '
-        'InfoValue1
+        'tbAttack
         '
-        Me.InfoValue1.Location = New System.Drawing.Point(238, 13)
-        Me.InfoValue1.Name = "q_1"
-        Me.InfoValue1.Size = New System.Drawing.Size(52, 21)
-        Me.InfoValue1.TabIndex = 33
-        Me.InfoValue1.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbAttack.Location = New System.Drawing.Point(238, 13)
+        Me.tbAttack.Name = "q_1"
+        Me.tbAttack.Size = New System.Drawing.Size(52, 21)
+        Me.tbAttack.TabIndex = 33
+        Me.tbAttack.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label27
         '
@@ -1548,13 +1548,13 @@ Partial Class UnitProperties
         Me.Label27.TabIndex = 32
         Me.Label27.Text = "攻击"
         '
-        'TextFieldK
+        'tbComprehension
         '
-        Me.TextFieldK.Location = New System.Drawing.Point(37, 257)
-        Me.TextFieldK.Name = "q_k"
-        Me.TextFieldK.Size = New System.Drawing.Size(52, 21)
-        Me.TextFieldK.TabIndex = 31
-        Me.TextFieldK.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbComprehension.Location = New System.Drawing.Point(37, 257)
+        Me.tbComprehension.Name = "q_k"
+        Me.tbComprehension.Size = New System.Drawing.Size(52, 21)
+        Me.tbComprehension.TabIndex = 31
+        Me.tbComprehension.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label26
         '
@@ -1565,13 +1565,13 @@ Partial Class UnitProperties
         Me.Label26.TabIndex = 30
         Me.Label26.Text = "悟性"
         '
-        'TextFieldFour
+        'tbLuck
         '
-        Me.TextFieldFour.Location = New System.Drawing.Point(37, 230)
-        Me.TextFieldFour.Name = "q_4"
-        Me.TextFieldFour.Size = New System.Drawing.Size(52, 21)
-        Me.TextFieldFour.TabIndex = 29
-        Me.TextFieldFour.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbLuck.Location = New System.Drawing.Point(37, 230)
+        Me.tbLuck.Name = "q_4"
+        Me.tbLuck.Size = New System.Drawing.Size(52, 21)
+        Me.tbLuck.TabIndex = 29
+        Me.tbLuck.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label25
         '
@@ -1582,21 +1582,21 @@ Partial Class UnitProperties
         Me.Label25.TabIndex = 28
         Me.Label25.Text = "幸运"
         '
-        'TextFieldM
+        'tbMindMax
         '
-        Me.TextFieldM.Location = New System.Drawing.Point(99, 203)
-        Me.TextFieldM.Name = "q_m"
-        Me.TextFieldM.Size = New System.Drawing.Size(52, 21)
-        Me.TextFieldM.TabIndex = 26
-        Me.TextFieldM.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbMindMax.Location = New System.Drawing.Point(99, 203)
+        Me.tbMindMax.Name = "q_m"
+        Me.tbMindMax.Size = New System.Drawing.Size(52, 21)
+        Me.tbMindMax.TabIndex = 26
+        Me.tbMindMax.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
-        'TextFieldN
+        'tbMind
         '
-        Me.TextFieldN.Location = New System.Drawing.Point(37, 203)
-        Me.TextFieldN.Name = "q_n"
-        Me.TextFieldN.Size = New System.Drawing.Size(52, 21)
-        Me.TextFieldN.TabIndex = 25
-        Me.TextFieldN.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbMind.Location = New System.Drawing.Point(37, 203)
+        Me.tbMind.Name = "q_n"
+        Me.tbMind.Size = New System.Drawing.Size(52, 21)
+        Me.tbMind.TabIndex = 25
+        Me.tbMind.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label23
         '
@@ -1616,21 +1616,21 @@ Partial Class UnitProperties
         Me.Label24.TabIndex = 27
         Me.Label24.Text = "/"
         '
-        'TextFieldB
+        'tbSpiritMax
         '
-        Me.TextFieldB.Location = New System.Drawing.Point(99, 176)
-        Me.TextFieldB.Name = "q_b"
-        Me.TextFieldB.Size = New System.Drawing.Size(52, 21)
-        Me.TextFieldB.TabIndex = 22
-        Me.TextFieldB.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbSpiritMax.Location = New System.Drawing.Point(99, 176)
+        Me.tbSpiritMax.Name = "q_b"
+        Me.tbSpiritMax.Size = New System.Drawing.Size(52, 21)
+        Me.tbSpiritMax.TabIndex = 22
+        Me.tbSpiritMax.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
-        'TextFieldV
+        'tbSpirit
         '
-        Me.TextFieldV.Location = New System.Drawing.Point(37, 176)
-        Me.TextFieldV.Name = "q_v"
-        Me.TextFieldV.Size = New System.Drawing.Size(52, 21)
-        Me.TextFieldV.TabIndex = 21
-        Me.TextFieldV.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbSpirit.Location = New System.Drawing.Point(37, 176)
+        Me.tbSpirit.Name = "q_v"
+        Me.tbSpirit.Size = New System.Drawing.Size(52, 21)
+        Me.tbSpirit.TabIndex = 21
+        Me.tbSpirit.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label21
         '
@@ -1650,21 +1650,21 @@ Partial Class UnitProperties
         Me.Label22.TabIndex = 23
         Me.Label22.Text = "/"
         '
-        'TextFieldC
+        'tbStaminaMax
         '
-        Me.TextFieldC.Location = New System.Drawing.Point(99, 149)
-        Me.TextFieldC.Name = "q_c"
-        Me.TextFieldC.Size = New System.Drawing.Size(52, 21)
-        Me.TextFieldC.TabIndex = 18
-        Me.TextFieldC.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbStaminaMax.Location = New System.Drawing.Point(99, 149)
+        Me.tbStaminaMax.Name = "q_c"
+        Me.tbStaminaMax.Size = New System.Drawing.Size(52, 21)
+        Me.tbStaminaMax.TabIndex = 18
+        Me.tbStaminaMax.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
-        'TextFieldX
+        'tbStamina
         '
-        Me.TextFieldX.Location = New System.Drawing.Point(37, 149)
-        Me.TextFieldX.Name = "q_x"
-        Me.TextFieldX.Size = New System.Drawing.Size(52, 21)
-        Me.TextFieldX.TabIndex = 17
-        Me.TextFieldX.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbStamina.Location = New System.Drawing.Point(37, 149)
+        Me.tbStamina.Name = "q_x"
+        Me.tbStamina.Size = New System.Drawing.Size(52, 21)
+        Me.tbStamina.TabIndex = 17
+        Me.tbStamina.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label19
         '
@@ -1684,21 +1684,21 @@ Partial Class UnitProperties
         Me.Label20.TabIndex = 19
         Me.Label20.Text = "/"
         '
-        'TextFieldSix
+        'tbEnergyMax
         '
-        Me.TextFieldSix.Location = New System.Drawing.Point(99, 122)
-        Me.TextFieldSix.Name = "q_6"
-        Me.TextFieldSix.Size = New System.Drawing.Size(52, 21)
-        Me.TextFieldSix.TabIndex = 14
-        Me.TextFieldSix.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbEnergyMax.Location = New System.Drawing.Point(99, 122)
+        Me.tbEnergyMax.Name = "q_6"
+        Me.tbEnergyMax.Size = New System.Drawing.Size(52, 21)
+        Me.tbEnergyMax.TabIndex = 14
+        Me.tbEnergyMax.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
-        'TextFieldFive
+        'tbEnergy
         '
-        Me.TextFieldFive.Location = New System.Drawing.Point(37, 122)
-        Me.TextFieldFive.Name = "q_5"
-        Me.TextFieldFive.Size = New System.Drawing.Size(52, 21)
-        Me.TextFieldFive.TabIndex = 13
-        Me.TextFieldFive.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbEnergy.Location = New System.Drawing.Point(37, 122)
+        Me.tbEnergy.Name = "q_5"
+        Me.tbEnergy.Size = New System.Drawing.Size(52, 21)
+        Me.tbEnergy.TabIndex = 13
+        Me.tbEnergy.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label17
         '
@@ -1718,21 +1718,21 @@ Partial Class UnitProperties
         Me.Label18.TabIndex = 15
         Me.Label18.Text = "/"
         '
-        'TextFieldZ
+        'tbHealthMax
         '
-        Me.TextFieldZ.Location = New System.Drawing.Point(99, 95)
-        Me.TextFieldZ.Name = "q_z"
-        Me.TextFieldZ.Size = New System.Drawing.Size(52, 21)
-        Me.TextFieldZ.TabIndex = 10
-        Me.TextFieldZ.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbHealthMax.Location = New System.Drawing.Point(99, 95)
+        Me.tbHealthMax.Name = "q_z"
+        Me.tbHealthMax.Size = New System.Drawing.Size(52, 21)
+        Me.tbHealthMax.TabIndex = 10
+        Me.tbHealthMax.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
-        'TextFieldL
+        'tbHealth
         '
-        Me.TextFieldL.Location = New System.Drawing.Point(37, 95)
-        Me.TextFieldL.Name = "q_l"
-        Me.TextFieldL.Size = New System.Drawing.Size(52, 21)
-        Me.TextFieldL.TabIndex = 9
-        Me.TextFieldL.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbHealth.Location = New System.Drawing.Point(37, 95)
+        Me.tbHealth.Name = "q_l"
+        Me.tbHealth.Size = New System.Drawing.Size(52, 21)
+        Me.tbHealth.TabIndex = 9
+        Me.tbHealth.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label15
         '
@@ -1752,21 +1752,21 @@ Partial Class UnitProperties
         Me.Label16.TabIndex = 11
         Me.Label16.Text = "/"
         '
-        'TextFieldQc
+        'tbMoodMax
         '
-        Me.TextFieldQc.Location = New System.Drawing.Point(99, 68)
-        Me.TextFieldQc.Name = "q_qc"
-        Me.TextFieldQc.Size = New System.Drawing.Size(52, 21)
-        Me.TextFieldQc.TabIndex = 6
-        Me.TextFieldQc.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbMoodMax.Location = New System.Drawing.Point(99, 68)
+        Me.tbMoodMax.Name = "q_qc"
+        Me.tbMoodMax.Size = New System.Drawing.Size(52, 21)
+        Me.tbMoodMax.TabIndex = 6
+        Me.tbMoodMax.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
-        'TextFieldQx
+        'tbMood
         '
-        Me.TextFieldQx.Location = New System.Drawing.Point(37, 68)
-        Me.TextFieldQx.Name = "q_qx"
-        Me.TextFieldQx.Size = New System.Drawing.Size(52, 21)
-        Me.TextFieldQx.TabIndex = 5
-        Me.TextFieldQx.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbMood.Location = New System.Drawing.Point(37, 68)
+        Me.tbMood.Name = "q_qx"
+        Me.tbMood.Size = New System.Drawing.Size(52, 21)
+        Me.tbMood.TabIndex = 5
+        Me.tbMood.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label13
         '
@@ -1786,21 +1786,21 @@ Partial Class UnitProperties
         Me.Label14.TabIndex = 7
         Me.Label14.Text = "/"
         '
-        'TextFieldU
+        'tbTotalAgeMonths
         '
-        Me.TextFieldU.Location = New System.Drawing.Point(99, 13)
-        Me.TextFieldU.Name = "q_u"
-        Me.TextFieldU.Size = New System.Drawing.Size(52, 21)
-        Me.TextFieldU.TabIndex = 2
-        Me.TextFieldU.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbTotalAgeMonths.Location = New System.Drawing.Point(99, 13)
+        Me.tbTotalAgeMonths.Name = "q_u"
+        Me.tbTotalAgeMonths.Size = New System.Drawing.Size(52, 21)
+        Me.tbTotalAgeMonths.TabIndex = 2
+        Me.tbTotalAgeMonths.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
-        'TextFieldY
+        'tbAgeMonths
         '
-        Me.TextFieldY.Location = New System.Drawing.Point(37, 13)
-        Me.TextFieldY.Name = "q_y"
-        Me.TextFieldY.Size = New System.Drawing.Size(52, 21)
-        Me.TextFieldY.TabIndex = 1
-        Me.TextFieldY.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tbAgeMonths.Location = New System.Drawing.Point(37, 13)
+        Me.tbAgeMonths.Name = "q_y"
+        Me.tbAgeMonths.Size = New System.Drawing.Size(52, 21)
+        Me.tbAgeMonths.TabIndex = 1
+        Me.tbAgeMonths.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label3
         '
@@ -2788,13 +2788,13 @@ Partial Class UnitProperties
         '
         Me.gbBattleAppearance.Controls.Add(Me.cbBattleAppearanceGender)
         Me.gbBattleAppearance.Controls.Add(Me.Label86)
-        Me.gbBattleAppearance.Controls.Add(Me.WeaponTypeBox)
+        Me.gbBattleAppearance.Controls.Add(Me.w_t)
         Me.gbBattleAppearance.Controls.Add(Me.Label84)
-        Me.gbBattleAppearance.Controls.Add(Me.WeaponElementBox)
+        Me.gbBattleAppearance.Controls.Add(Me.w_e)
         Me.gbBattleAppearance.Controls.Add(Me.Label83)
-        Me.gbBattleAppearance.Controls.Add(Me.WeaponWeightBox)
+        Me.gbBattleAppearance.Controls.Add(Me.w_w)
         Me.gbBattleAppearance.Controls.Add(Me.Label82)
-        Me.gbBattleAppearance.Controls.Add(Me.WeaponRangeBox)
+        Me.gbBattleAppearance.Controls.Add(Me.w_r)
         Me.gbBattleAppearance.Controls.Add(Me.Label81)
         Me.gbBattleAppearance.Location = New System.Drawing.Point(530, 3)
         Me.gbBattleAppearance.Name = "gbBattleAppearance"
@@ -2822,13 +2822,13 @@ Partial Class UnitProperties
         Me.Label86.TabIndex = 23
         Me.Label86.Text = "战斗形象性别"
         '
-        'WeaponTypeBox
+        'w_t
         '
-        Me.WeaponTypeBox.Location = New System.Drawing.Point(14, 212)
-        Me.WeaponTypeBox.Name = "w_t"
-        Me.WeaponTypeBox.Size = New System.Drawing.Size(58, 21)
-        Me.WeaponTypeBox.TabIndex = 17
-        Me.WeaponTypeBox.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        Me.w_t.Location = New System.Drawing.Point(14, 212)
+        Me.w_t.Name = "w_t"
+        Me.w_t.Size = New System.Drawing.Size(58, 21)
+        Me.w_t.TabIndex = 17
+        Me.w_t.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
         'Label84
         '
@@ -2839,13 +2839,13 @@ Partial Class UnitProperties
         Me.Label84.TabIndex = 16
         Me.Label84.Text = "后发"
         '
-        'WeaponElementBox
+        'w_e
         '
-        Me.WeaponElementBox.Location = New System.Drawing.Point(14, 167)
-        Me.WeaponElementBox.Name = "w_e"
-        Me.WeaponElementBox.Size = New System.Drawing.Size(58, 21)
-        Me.WeaponElementBox.TabIndex = 15
-        Me.WeaponElementBox.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        Me.w_e.Location = New System.Drawing.Point(14, 167)
+        Me.w_e.Name = "w_e"
+        Me.w_e.Size = New System.Drawing.Size(58, 21)
+        Me.w_e.TabIndex = 15
+        Me.w_e.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
         'Label83
         '
@@ -2856,13 +2856,13 @@ Partial Class UnitProperties
         Me.Label83.TabIndex = 14
         Me.Label83.Text = "后背"
         '
-        'WeaponWeightBox
+        'w_w
         '
-        Me.WeaponWeightBox.Location = New System.Drawing.Point(14, 123)
-        Me.WeaponWeightBox.Name = "w_w"
-        Me.WeaponWeightBox.Size = New System.Drawing.Size(58, 21)
-        Me.WeaponWeightBox.TabIndex = 13
-        Me.WeaponWeightBox.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        Me.w_w.Location = New System.Drawing.Point(14, 123)
+        Me.w_w.Name = "w_w"
+        Me.w_w.Size = New System.Drawing.Size(58, 21)
+        Me.w_w.TabIndex = 13
+        Me.w_w.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
         'Label82
         '
@@ -2873,13 +2873,13 @@ Partial Class UnitProperties
         Me.Label82.TabIndex = 12
         Me.Label82.Text = "衣服"
         '
-        'WeaponRangeBox
+        'w_r
         '
-        Me.WeaponRangeBox.Location = New System.Drawing.Point(14, 79)
-        Me.WeaponRangeBox.Name = "w_r"
-        Me.WeaponRangeBox.Size = New System.Drawing.Size(58, 21)
-        Me.WeaponRangeBox.TabIndex = 11
-        Me.WeaponRangeBox.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        Me.w_r.Location = New System.Drawing.Point(14, 79)
+        Me.w_r.Name = "w_r"
+        Me.w_r.Size = New System.Drawing.Size(58, 21)
+        Me.w_r.TabIndex = 11
+        Me.w_r.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
         'Label81
         '
@@ -2898,13 +2898,13 @@ Partial Class UnitProperties
         Me.gbUnitAppearance.Controls.Add(Me.Label63)
         Me.gbUnitAppearance.Controls.Add(Me.cbBaseAppearanceGender)
         Me.gbUnitAppearance.Controls.Add(Me.Label85)
-        Me.gbUnitAppearance.Controls.Add(Me.EquipDefenseBox)
+        Me.gbUnitAppearance.Controls.Add(Me.e_d)
         Me.gbUnitAppearance.Controls.Add(Me.Label80)
-        Me.gbUnitAppearance.Controls.Add(Me.EquipPowerBox)
+        Me.gbUnitAppearance.Controls.Add(Me.e_p)
         Me.gbUnitAppearance.Controls.Add(Me.Label79)
-        Me.gbUnitAppearance.Controls.Add(Me.EquipAgilityBox)
+        Me.gbUnitAppearance.Controls.Add(Me.e_a)
         Me.gbUnitAppearance.Controls.Add(Me.Label78)
-        Me.gbUnitAppearance.Controls.Add(Me.EquipTypeBox)
+        Me.gbUnitAppearance.Controls.Add(Me.e_t)
         Me.gbUnitAppearance.Controls.Add(Me.Label77)
         Me.gbUnitAppearance.Controls.Add(Me.e_i)
         Me.gbUnitAppearance.Controls.Add(Me.Label76)
@@ -2918,7 +2918,7 @@ Partial Class UnitProperties
         Me.gbUnitAppearance.Controls.Add(Me.Label72)
         Me.gbUnitAppearance.Controls.Add(Me.e_r)
         Me.gbUnitAppearance.Controls.Add(Me.Label66)
-        Me.gbUnitAppearance.Controls.Add(Me.EquipWeightBox)
+        Me.gbUnitAppearance.Controls.Add(Me.e_w)
         Me.gbUnitAppearance.Controls.Add(Me.Label65)
         Me.gbUnitAppearance.Location = New System.Drawing.Point(3, 3)
         Me.gbUnitAppearance.Name = "gbUnitAppearance"
@@ -2980,13 +2980,13 @@ Partial Class UnitProperties
         Me.Label85.TabIndex = 22
         Me.Label85.Text = "外形性别"
         '
-        'EquipDefenseBox
+        'e_d
         '
-        Me.EquipDefenseBox.Location = New System.Drawing.Point(315, 364)
-        Me.EquipDefenseBox.Name = "e_d"
-        Me.EquipDefenseBox.Size = New System.Drawing.Size(58, 21)
-        Me.EquipDefenseBox.TabIndex = 21
-        Me.EquipDefenseBox.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        Me.e_d.Location = New System.Drawing.Point(315, 364)
+        Me.e_d.Name = "e_d"
+        Me.e_d.Size = New System.Drawing.Size(58, 21)
+        Me.e_d.TabIndex = 21
+        Me.e_d.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
         'Label80
         '
@@ -2997,13 +2997,13 @@ Partial Class UnitProperties
         Me.Label80.TabIndex = 20
         Me.Label80.Text = "脸饰(主)"
         '
-        'EquipPowerBox
+        'e_p
         '
-        Me.EquipPowerBox.Location = New System.Drawing.Point(139, 364)
-        Me.EquipPowerBox.Name = "e_p"
-        Me.EquipPowerBox.Size = New System.Drawing.Size(58, 21)
-        Me.EquipPowerBox.TabIndex = 19
-        Me.EquipPowerBox.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        Me.e_p.Location = New System.Drawing.Point(139, 364)
+        Me.e_p.Name = "e_p"
+        Me.e_p.Size = New System.Drawing.Size(58, 21)
+        Me.e_p.TabIndex = 19
+        Me.e_p.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
         'Label79
         '
@@ -3014,13 +3014,13 @@ Partial Class UnitProperties
         Me.Label79.TabIndex = 18
         Me.Label79.Text = "衣服"
         '
-        'EquipAgilityBox
+        'e_a
         '
-        Me.EquipAgilityBox.Location = New System.Drawing.Point(382, 289)
-        Me.EquipAgilityBox.Name = "e_a"
-        Me.EquipAgilityBox.Size = New System.Drawing.Size(58, 21)
-        Me.EquipAgilityBox.TabIndex = 17
-        Me.EquipAgilityBox.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        Me.e_a.Location = New System.Drawing.Point(382, 289)
+        Me.e_a.Name = "e_a"
+        Me.e_a.Size = New System.Drawing.Size(58, 21)
+        Me.e_a.TabIndex = 17
+        Me.e_a.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
         'Label78
         '
@@ -3031,13 +3031,13 @@ Partial Class UnitProperties
         Me.Label78.TabIndex = 16
         Me.Label78.Text = "后背"
         '
-        'EquipTypeBox
+        'e_t
         '
-        Me.EquipTypeBox.Location = New System.Drawing.Point(71, 289)
-        Me.EquipTypeBox.Name = "e_t"
-        Me.EquipTypeBox.Size = New System.Drawing.Size(58, 21)
-        Me.EquipTypeBox.TabIndex = 15
-        Me.EquipTypeBox.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        Me.e_t.Location = New System.Drawing.Point(71, 289)
+        Me.e_t.Name = "e_t"
+        Me.e_t.Size = New System.Drawing.Size(58, 21)
+        Me.e_t.TabIndex = 15
+        Me.e_t.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
         'Label77
         '
@@ -3150,13 +3150,13 @@ Partial Class UnitProperties
         Me.Label66.TabIndex = 2
         Me.Label66.Text = "前发"
         '
-        'EquipWeightBox
+        'e_w
         '
-        Me.EquipWeightBox.Location = New System.Drawing.Point(228, 39)
-        Me.EquipWeightBox.Name = "e_w"
-        Me.EquipWeightBox.Size = New System.Drawing.Size(58, 21)
-        Me.EquipWeightBox.TabIndex = 1
-        Me.EquipWeightBox.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        Me.e_w.Location = New System.Drawing.Point(228, 39)
+        Me.e_w.Name = "e_w"
+        Me.e_w.Size = New System.Drawing.Size(58, 21)
+        Me.e_w.TabIndex = 1
+        Me.e_w.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
         'Label65
         '
@@ -3548,48 +3548,48 @@ Partial Class UnitProperties
     Friend WithEvents tbFirstName As System.Windows.Forms.TextBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents lblDisposition As System.Windows.Forms.Label
-    Friend WithEvents ComboFieldH As System.Windows.Forms.ComboBox
-    Friend WithEvents ComboFieldG As System.Windows.Forms.ComboBox
-    Friend WithEvents ComboFieldF As System.Windows.Forms.ComboBox
+    Friend WithEvents cbOutTrail2 As System.Windows.Forms.ComboBox
+    Friend WithEvents cbOutTrail1 As System.Windows.Forms.ComboBox
+    Friend WithEvents cbInTrail As System.Windows.Forms.ComboBox
     Friend WithEvents Label3 As System.Windows.Forms.Label
-    Friend WithEvents TextFieldU As System.Windows.Forms.TextBox
-    Friend WithEvents TextFieldY As System.Windows.Forms.TextBox
+    Friend WithEvents tbTotalAgeMonths As System.Windows.Forms.TextBox
+    Friend WithEvents tbAgeMonths As System.Windows.Forms.TextBox
     Friend WithEvents Label4 As System.Windows.Forms.Label
-    Friend WithEvents TextFieldK As System.Windows.Forms.TextBox
+    Friend WithEvents tbComprehension As System.Windows.Forms.TextBox
     Friend WithEvents Label26 As System.Windows.Forms.Label
-    Friend WithEvents TextFieldFour As System.Windows.Forms.TextBox
+    Friend WithEvents tbLuck As System.Windows.Forms.TextBox
     Friend WithEvents Label25 As System.Windows.Forms.Label
-    Friend WithEvents TextFieldM As System.Windows.Forms.TextBox
-    Friend WithEvents TextFieldN As System.Windows.Forms.TextBox
+    Friend WithEvents tbMindMax As System.Windows.Forms.TextBox
+    Friend WithEvents tbMind As System.Windows.Forms.TextBox
     Friend WithEvents Label23 As System.Windows.Forms.Label
     Friend WithEvents Label24 As System.Windows.Forms.Label
-    Friend WithEvents TextFieldB As System.Windows.Forms.TextBox
-    Friend WithEvents TextFieldV As System.Windows.Forms.TextBox
+    Friend WithEvents tbSpiritMax As System.Windows.Forms.TextBox
+    Friend WithEvents tbSpirit As System.Windows.Forms.TextBox
     Friend WithEvents Label21 As System.Windows.Forms.Label
     Friend WithEvents Label22 As System.Windows.Forms.Label
-    Friend WithEvents TextFieldC As System.Windows.Forms.TextBox
-    Friend WithEvents TextFieldX As System.Windows.Forms.TextBox
+    Friend WithEvents tbStaminaMax As System.Windows.Forms.TextBox
+    Friend WithEvents tbStamina As System.Windows.Forms.TextBox
     Friend WithEvents Label19 As System.Windows.Forms.Label
     Friend WithEvents Label20 As System.Windows.Forms.Label
-    Friend WithEvents TextFieldSix As System.Windows.Forms.TextBox
-    Friend WithEvents TextFieldFive As System.Windows.Forms.TextBox
+    Friend WithEvents tbEnergyMax As System.Windows.Forms.TextBox
+    Friend WithEvents tbEnergy As System.Windows.Forms.TextBox
     Friend WithEvents Label17 As System.Windows.Forms.Label
     Friend WithEvents Label18 As System.Windows.Forms.Label
-    Friend WithEvents TextFieldZ As System.Windows.Forms.TextBox
-    Friend WithEvents TextFieldL As System.Windows.Forms.TextBox
+    Friend WithEvents tbHealthMax As System.Windows.Forms.TextBox
+    Friend WithEvents tbHealth As System.Windows.Forms.TextBox
     Friend WithEvents Label15 As System.Windows.Forms.Label
     Friend WithEvents Label16 As System.Windows.Forms.Label
-    Friend WithEvents TextFieldQc As System.Windows.Forms.TextBox
-    Friend WithEvents TextFieldQx As System.Windows.Forms.TextBox
+    Friend WithEvents tbMoodMax As System.Windows.Forms.TextBox
+    Friend WithEvents tbMood As System.Windows.Forms.TextBox
     Friend WithEvents Label13 As System.Windows.Forms.Label
     Friend WithEvents Label14 As System.Windows.Forms.Label
-    Friend WithEvents TextFieldQq As System.Windows.Forms.TextBox
+    Friend WithEvents tbCritDamageResistance As System.Windows.Forms.TextBox
     Friend WithEvents Label35 As System.Windows.Forms.Label
-    Friend WithEvents TextFieldEight As System.Windows.Forms.TextBox
+    Friend WithEvents tbCritDamage As System.Windows.Forms.TextBox
     Friend WithEvents Label36 As System.Windows.Forms.Label
-    Friend WithEvents TextFieldQw As System.Windows.Forms.TextBox
+    Friend WithEvents tbMoveSpeed As System.Windows.Forms.TextBox
     Friend WithEvents Label33 As System.Windows.Forms.Label
-    Friend WithEvents TextFieldNine As System.Windows.Forms.TextBox
+    Friend WithEvents tbCritResistance As System.Windows.Forms.TextBox
     Friend WithEvents Label34 As Label
     Friend WithEvents tbCritChance As TextBox
     Friend WithEvents Label31 As Label
@@ -3716,22 +3716,22 @@ Partial Class UnitProperties
     Friend WithEvents btnRemoveFromStorage As System.Windows.Forms.Button
     Friend WithEvents gbBattleAppearance As System.Windows.Forms.GroupBox
     Friend WithEvents gbUnitAppearance As System.Windows.Forms.GroupBox
-    Friend WithEvents EquipWeightBox As System.Windows.Forms.TextBox
+    Friend WithEvents e_w As System.Windows.Forms.TextBox
     Friend WithEvents Label65 As System.Windows.Forms.Label
-    Friend WithEvents WeaponTypeBox As System.Windows.Forms.TextBox
+    Friend WithEvents w_t As System.Windows.Forms.TextBox
     Friend WithEvents Label84 As System.Windows.Forms.Label
-    Friend WithEvents WeaponElementBox As System.Windows.Forms.TextBox
+    Friend WithEvents w_e As System.Windows.Forms.TextBox
     Friend WithEvents Label83 As System.Windows.Forms.Label
-    Friend WithEvents WeaponWeightBox As System.Windows.Forms.TextBox
+    Friend WithEvents w_w As System.Windows.Forms.TextBox
     Friend WithEvents Label82 As System.Windows.Forms.Label
-    Friend WithEvents WeaponRangeBox As System.Windows.Forms.TextBox
+    Friend WithEvents w_r As System.Windows.Forms.TextBox
     Friend WithEvents Label81 As System.Windows.Forms.Label
-    Friend WithEvents EquipDefenseBox As System.Windows.Forms.TextBox
+    Friend WithEvents e_d As System.Windows.Forms.TextBox
     Friend WithEvents Label80 As System.Windows.Forms.Label
-    Friend WithEvents EquipPowerBox As System.Windows.Forms.TextBox
+    Friend WithEvents e_p As System.Windows.Forms.TextBox
     Friend WithEvents Label79 As System.Windows.Forms.Label
-    Friend WithEvents EquipAgilityBox As System.Windows.Forms.TextBox
+    Friend WithEvents e_a As System.Windows.Forms.TextBox
     Friend WithEvents Label78 As System.Windows.Forms.Label
-    Friend WithEvents EquipTypeBox As System.Windows.Forms.TextBox
+    Friend WithEvents e_t As System.Windows.Forms.TextBox
     Friend WithEvents Label77 As System.Windows.Forms.Label
 End Class

@@ -93,37 +93,6 @@ Partial Public Class UnitProperties
     ''' </summary>
     Private components As System.ComponentModel.IContainer
 
-    Friend WithEvents InfoValue7 As TextBox
-    Friend WithEvents InfoValueQr As TextBox
-    Friend WithEvents InfoValueQe As TextBox
-    Friend WithEvents InfoValue3 As TextBox
-    Friend WithEvents InfoValue2 As TextBox
-    Friend WithEvents InfoValue1 As TextBox
-    Friend WithEvents InfoValueWw As TextBox
-    Friend WithEvents InfoValueWq As TextBox
-    Friend WithEvents InfoValueQz As TextBox
-    Friend WithEvents InfoValueQl As TextBox
-    Friend WithEvents InfoValueQk As TextBox
-    Friend WithEvents InfoValueQj As TextBox
-    Friend WithEvents InfoValueQp As TextBox
-    Friend WithEvents InfoValueQo As TextBox
-    Friend WithEvents InfoValueQi As TextBox
-    Friend WithEvents InfoValueQu As TextBox
-    Friend WithEvents InfoValueQy As TextBox
-    Friend WithEvents InfoValueQt As TextBox
-    Friend WithEvents InfoValueQh As TextBox
-    Friend WithEvents InfoValueQg As TextBox
-    Friend WithEvents InfoValueQf As TextBox
-    Friend WithEvents InfoValueQa As TextBox
-    Friend WithEvents InfoValueQs As TextBox
-    Friend WithEvents InfoValueQd As TextBox
-    Friend WithEvents InfoChoice3 As ComboBox
-    Friend WithEvents InfoChoice2 As ComboBox
-    Friend WithEvents InfoChoice1 As ComboBox
-    Friend WithEvents InfoValueP As TextBox
-    Friend WithEvents InfoValueO As TextBox
-    Friend WithEvents InfoValueA As TextBox
-    Friend WithEvents InfoValueI As TextBox
     Friend WithEvents e_i As TextBox
     Friend WithEvents Label76 As Label
     Friend WithEvents e_o As TextBox
@@ -198,8 +167,8 @@ Partial Public Class UnitProperties
     Friend WithEvents Label99 As Label
     Friend WithEvents Label98 As Label
     Friend WithEvents Label97 As Label
-    Friend WithEvents AttributeCombo As ComboBox
+    Friend WithEvents cbSH As ComboBox
     Friend WithEvents Label100 As Label
     Friend WithEvents Label101 As Label
-    Friend WithEvents AmountBox As TextBox
+    Friend WithEvents tbDaoPoint As TextBox
 End Class
