@@ -50,10 +50,6 @@ Partial Public Class UnitProperties
         If idx >= 0 Then UnitPick.SelectedIndex = idx + If(UnitPick.Items(0).ToString = "无", 1, 0)
     End Sub
 
-    Private Function FindAllChildren(control As Control) As IEnumerable(Of Control)
-        Return control.Controls.Cast(Of Control).SelectMany(Function(c) FindAllChildren(c).Concat({c}))
-    End Function
-
     Private Function UnitPath(Optional subPath As String = "") As String
         Return $"allUnit.{_UnitIdentity}{subPath}"
     End Function

@@ -266,7 +266,6 @@ Partial Public Class UnitProperties
         ' Needs combo boxes named cbAddLuck_0 up to cbAddLuck_{AddLuck-1} in gbAddLuck, and one
         ' entry in ex for each. Both counts come from the same upGrade children.
         For addluck_cb As Integer = 0 To PlayerInfo.AddLuck - 1
-            Dim cb_name = $"cbAddLuck_{addluck_cb}"
             Dim tb_pre As ComboBox = gbAddLuck.Controls($"cbAddLuck_{addluck_cb}")
             tb_pre.Enabled = True
             If Not ex(addluck_cb).Trim() = String.Empty Then tb_pre.SelectedIndex = tb_pre.Items.IndexOf(ex(addluck_cb)) Else tb_pre.Text = String.Empty

@@ -20,9 +20,6 @@ Partial Public Class UnitProperties
             cbEnableExtendedAddLucks.BringToFront()
         End If
 
-        For Each c In FindAllChildren(Me)
-        Next
-
         ' Player-only controls are disabled for any other unit.
         If IsPlayer = False Then
             tbPlayerView.Enabled = False
@@ -437,7 +434,6 @@ Partial Public Class UnitProperties
         ' Only cbAddLuck_0 to cbAddLuck_8 are handled. Any id outside that range is ignored.
         If id > 8 Then Return
         If id < 0 Then Return
-        Dim n = $"cbAddLuck_{id}"
 
         Dim cb As ComboBox = gbAddLuck.Controls($"cbAddLuck_{id}")
         cb.Enabled = False

@@ -1,4 +1,3 @@
-Imports GSE.Libs.Enum
 Imports GSE.Libs.Common
 Imports Newtonsoft.Json.Linq
 

@@ -1,9 +1,4 @@
 Imports GSE.Libs.Common
-Imports GSE.Libs.DataWindow
-Imports GSE.Libs.GBLibs.CreateWorldTypeDataStruct
-Imports GSE.Libs.GBLibs.GsePubFunc
-Imports GSE.Libs.GBLibs.GuiGuBaHuangTypeDataStruct
-Imports GSE.Libs.GSEProperty
 Imports Newtonsoft.Json
 Imports Newtonsoft.Json.Linq
 

@@ -356,7 +356,7 @@ Partial Public Class UnitProperties
         tvRelationship.Nodes.AddRange(_RelationShip.ToTreeNode())
         ' Assumes ToTreeNode returns at least twelve top-level nodes, with node 11 having a child.
         If IsPlayer Then
-            tvRelationship.Nodes(11).Text &= CType("(别自恋了)", String)
+            tvRelationship.Nodes(11).Text &= "(别自恋了)"
             tvRelationship.Nodes(11).ForeColor = Color.Red
             tvRelationship.Nodes(11).Nodes(0).ForeColor = Color.Red
         End If
