@@ -64,7 +64,7 @@ Public Class DHInfo
     ''' product beyond Integer range throws OverflowException.
     ''' </summary>
     Public Function IfIllegal() As Boolean
-        Return IIf(Proper11 * Proper21 * Proper31 = 0, False, True)
+        Return Proper11 * Proper21 * Proper31 <> 0
     End Function
 End Class
 #Enable Warning IDE1006 ' 命名样式

@@ -10,6 +10,8 @@ Public Class DataOperator
     ''' UUID生成所用的字符串
     ''' </summary>
     Private Shared UUIDGenerateChars As String = "abcdefghijklmnopqrstuvvwxyzABCDEFGHIJKLMNOPQRSTUVWXYZ0123456789"
+    ' One generator for every call: a new one seeded from the clock gives the same ids twice
+    ' within one millisecond.
     Private Shared UUIDRandom As New Random()
     ''' <summary>
     ''' 设置技能界面的初始json模式
@@ -77,12 +79,9 @@ Public Class DataOperator
     Public Shared Function GenerateUUID() As String
         Dim length As Integer = UUIDGenerateChars.Length
         Randomize()
-        ' One generator for every call: a new one seeded from the clock gives the same ids twice
-        ' within one millisecond.
-        Dim r As Random = UUIDRandom
         Dim rst As String = ""
         For index = 0 To 5
-            rst &= UUIDGenerateChars(r.Next(0, length))
+            rst &= UUIDGenerateChars(UUIDRandom.Next(0, length))
         Next
         Return rst
     End Function

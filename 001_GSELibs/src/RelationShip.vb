@@ -113,7 +113,6 @@ Public Class RelationShip
     Public Function GetNameFromUUID(ByVal UUID As String)
         If UUID Is Nothing Then Return Nothing
         If UUID.Trim = "" Then Return UUID
-        If UUID.Trim = Nothing Then Return UUID
         ' IDs missing from the global table are shown as the raw ID.
         If Array.IndexOf(GInfo.GlobalUnitList.Keys.ToArray, UUID) >= 0 Then
             Return GInfo.GlobalUnitList.Item(UUID)
@@ -316,7 +315,6 @@ Public Class RelationShip
                         Me.BrotherBack.Add(GetUUIDFromNode(n, n.Text))
                     Next
                 Case 7 '"夫妻"
-                    Me.Married = Nothing
                     ' ToTreeNode always gives this node exactly one child, even when Married is
                     ' empty, so Item(0) exists for trees it built.
                     Me.Married = GetUUIDFromNode(t.Nodes.Item(0), t.Nodes.Item(0).Text)

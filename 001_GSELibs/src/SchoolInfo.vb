@@ -113,11 +113,11 @@ Public Class SchoolInfo
         ' Codes in Values are looked up in list order and joined with no separator, so an empty
         ' list gives an empty string. A null Values throws on iteration, and CInt throws on a
         ' non-numeric code.
-        Dim i As String = String.Empty
+        Dim name As String = String.Empty
         For Each v In Values
-            i += Naming.GetSchoolNameString(CInt(v), sinfo)
+            name += Naming.GetSchoolNameString(CInt(v), sinfo)
         Next
-        Return i
+        Return name
     End Function
 End Class
 

@@ -7,7 +7,7 @@ Namespace GSE.Libs
     ''' table is loaded; _Player_Identity is the exception and stays Nothing until it is assigned.
     ''' </summary>
     Public Class SysInfo
-        Public TempDir As New String(String.Empty)
+        Public TempDir As String = String.Empty
 
 
         Public JObjects As IList(Of JObject) = New List(Of JObject)

@@ -33,7 +33,7 @@ Namespace GSE.Libs
         Public Function GetUnitName() As String
             ' Needs at least two entries in UnitName, or an ArgumentOutOfRangeException is thrown,
             ' and entries past the second are ignored; for example {"Li", "Bai"} gives "LiBai".
-            Return New String(String.Format("{0}{1}", UnitName(0), UnitName(1)))
+            Return String.Format("{0}{1}", UnitName(0), UnitName(1))
         End Function
     End Class
 

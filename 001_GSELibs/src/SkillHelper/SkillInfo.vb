@@ -2,10 +2,10 @@ Imports Newtonsoft.Json
 
 Namespace GSE.Libs.SkillHelper
     Public Class SkillEquipedInfo
-        Public Property MainSkill As New String(String.Empty)
-        Public Property SubSkill As New String(String.Empty)
-        Public Property Ultimate As New String(String.Empty)
-        Public Property BodyStep As New String(String.Empty)
+        Public Property MainSkill As String = String.Empty
+        Public Property SubSkill As String = String.Empty
+        Public Property Ultimate As String = String.Empty
+        Public Property BodyStep As String = String.Empty
         ''' <summary>
         ''' Starts with eight empty entries so that slots 0 to 7 can be assigned by index without
         ''' calling Add first.
@@ -19,13 +19,13 @@ Namespace GSE.Libs.SkillHelper
         ''' does not change how the data is read or written.
         ''' </summary>
         <JsonProperty("q")>
-        Public SoleID As New String(String.Empty)
+        Public SoleID As String = String.Empty
 
         <JsonProperty("w")>
         Public Values As New List(Of Integer)
 
         <JsonProperty("e")>
-        Public ValuesStr As New String(String.Empty)
+        Public ValuesStr As String = String.Empty
     End Class
 
     Public Class AllObject
