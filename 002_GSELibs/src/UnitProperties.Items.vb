@@ -413,12 +413,12 @@ Partial Public Class UnitProperties
     End Sub
     Private Function GetRelationData(ByRef node As TreeNode) As String
         Dim RootNodeIndex As Integer
-        RootNodeIndex = GetNodeRootIndex(node.Parent)
+        RootNodeIndex = GetNodeIndex(node.Parent)
         Select Case RootNodeIndex
             ' Categories 12 and 13 are JObjects keyed by UUID and read by property position. Every
             ' other category except 7 and 11 is a list of UUID strings.
             Case 12, 13
-                Return _RelationShip.GetNameFromUUID(DirectCast(_RelationShip.Infos(RootNodeIndex), JObject).Properties.ElementAtOrDefault(GetNodeRootIndex(node)).Name)
+                Return _RelationShip.GetNameFromUUID(DirectCast(_RelationShip.Infos(RootNodeIndex), JObject).Properties.ElementAtOrDefault(GetNodeIndex(node)).Name)
             Case 7
                 Return _RelationShip.GetNameFromUUID(_RelationShip.Married)
             Case 11
@@ -426,11 +426,10 @@ Partial Public Class UnitProperties
                 ' without a name lookup.
                 Return _RelationShip.IntimToPlayerUnit
             Case Else
-                Return _RelationShip.GetNameFromUUID(DirectCast(_RelationShip.Infos(RootNodeIndex), List(Of String)).Item(GetNodeRootIndex(node)))
+                Return _RelationShip.GetNameFromUUID(DirectCast(_RelationShip.Infos(RootNodeIndex), List(Of String)).Item(GetNodeIndex(node)))
         End Select
     End Function
-    Private Function GetNodeRootIndex(ByRef node As TreeNode) As Integer
-        ' Returns the node's own position among its siblings, not the index of its root.
+    Private Function GetNodeIndex(ByRef node As TreeNode) As Integer
         Return node.Index
     End Function
     Private Sub tvRelationship_AfterSelect(sender As TreeView, e As TreeViewEventArgs) Handles tvRelationship.AfterSelect
@@ -447,7 +446,7 @@ Partial Public Class UnitProperties
 
         _Effect_Relationship_RootNode = GetEffectRootNode(e.Node)
 
-        Select Case GetNodeRootIndex(RootNode)
+        Select Case GetNodeIndex(RootNode)
             Case 12
                 If e.Node.Level = 1 Then
                     Dim ItemIdx As Integer = e.Node.Index

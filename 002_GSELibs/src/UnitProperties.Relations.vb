@@ -460,12 +460,12 @@ Partial Public Class UnitProperties
             If NewOne <> _RelationShip.GetPlayerUUID() Then
                 AddNowRelation(NewOne)
             Else
-                ChangeUintToPlayer(NewOne, 200)
+                ChangeUnitToPlayer(NewOne, 200)
             End If
         End If
     End Sub
 
-    Private Sub ChangeUintToPlayer(UUID As String, Rel As Double)
+    Private Sub ChangeUnitToPlayer(UUID As String, Rel As Double)
         Dim unit_unit = GetUnitRelation(UUID)
         unit_unit.IntimToPlayerUnit = Rel
         ReplaceRelation(UUID, unit_unit)

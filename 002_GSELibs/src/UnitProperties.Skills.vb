@@ -321,7 +321,7 @@ Partial Public Class UnitProperties
     ''' Clicking a row other than the one loaded in the editor clears the editor. Reselecting the
     ''' loaded row keeps any edits in progress.
     ''' </summary>
-    Private Sub lbSkills_Sic(sender As Object, e As EventArgs) Handles lbSkills.SelectedIndexChanged
+    Private Sub lbSkills_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lbSkills.SelectedIndexChanged
         If lbSkills.SelectedIndex = _LastEditSkillIdx Then Exit Sub
         siSkillInfo.ClearContents()
     End Sub
